@@ -1,0 +1,84 @@
+Imports System.IO
+Imports System.Globalization
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SimulatedAlleleFrequencyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SimulatedRelatednessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ7Δ8EstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestGroupDifferenceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AboutCoancestryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents OpenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PrintToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CutToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents CopyToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PasteToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents HelpToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GuideToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExclusionProbabilityToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DryadicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WangToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LiLynchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LynchRitlandToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RitlandToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuellerGoodnightToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DryadicToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TruthSimulatedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ19EstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ19CI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+    ''' <summary>
+    ''' Runs the startup sequence in order: about screen, working directory, recent projects, empty
+    ''' project state, then number formatting.
+    ''' </summary>
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        AboutBox1.Show()
+        AboutBox1.Activate()
+        ' Lets the about screen paint before the timed wait starts.
+        Application.DoEvents()
+        Dim t1 As Date = Now
+        ' Pumps messages for five seconds so the about screen stays drawn; the main form does not
+        ' appear until this loop ends.
+        While Now.Subtract(t1).TotalSeconds < 5
+            Application.DoEvents()
+        End While
+        AboutBox1.Close()
+
+        ' Read here, before any file dialog has run, so it holds the directory the program started
+        ' from.
+        CurrentDir = Directory.GetCurrentDirectory
+
+        LoadRecentProjects()
+
+        ' Cleared before ProjectSelectedChanged is called, so that call runs with no project
+        ' selected.
+        ProjectSelected = False
+        ProjectSelectedChanged()
+
+        ' Only this thread's culture changes, and only after LoadRecentProjects has run under the
+        ' system culture. With en-GB, 0.25 formats and parses as "0.25" rather than "0,25". False
+        ' ignores the user's own regional overrides.
+        If CultureInfo.CurrentCulture.Name <> "en-GB" Then System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", False)
+
+    End Sub
+
+End Class
