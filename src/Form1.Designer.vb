@@ -1,5 +1,18 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Form1
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -679,4 +692,49 @@ Partial Class Form1
 
     End Sub
 
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentProjectsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project4ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Project6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PageSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RunToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StartRunningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StopRunningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ShowRunningStatusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GenotypeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlleleFrequencyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GenotypingErrorRateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ViewResultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RelatednessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RelatednessCI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ7ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ7CI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ8EstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Δ8CI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FEstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FCI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents testToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
 End Class

@@ -81,4 +81,68 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>The table that Form5 shows, filters and plots.</summary>
+    Public myTable As DataTable
+    ''' <summary>True while the estimation engine runs.</summary>
+    Public MyProcessRunning As Boolean
+
+    ''' <summary>
+    ''' Reads RecentProjects.txt in the program's folder, newest first, into RecentProjects and
+    ''' shows them as the items Project 1 to 6, hiding the unused ones.
+    ''' </summary>
+    Public Sub LoadRecentProjects()
+        NumberRecentProjects = 0
+        Dim FileName As String = CurrentDir & "\RecentProjects.txt"
+        If File.Exists(FileName) Then
+            For Each line As String In File.ReadAllLines(FileName)
+                If Trim(line) <> "" AndAlso NumberRecentProjects < 6 Then
+                    RecentProjects(NumberRecentProjects) = Trim(line)
+                    NumberRecentProjects += 1
+                End If
+            Next
+        End If
+        Dim Items() As ToolStripMenuItem = {Project1ToolStripMenuItem, Project2ToolStripMenuItem, Project3ToolStripMenuItem, Project4ToolStripMenuItem, Project5ToolStripMenuItem, Project6ToolStripMenuItem}
+        For i As Integer = 0 To 5
+            Items(i).Visible = i < NumberRecentProjects
+            If i < NumberRecentProjects Then Items(i).Text = RecentProjects(i)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Loads ListViewFileName (comma or space separated) into myTable with the given column names
+    ''' and types, and shows it in Form5 under the title.
+    ''' </summary>
+    Public Sub ResultsInListView(ByVal Title As String, ByVal ColumnHeader() As String, ByVal ColumnType() As String)
+        Dim Table As New DataTable
+        For i As Integer = 0 To ColumnHeader.Length - 1
+            Table.Columns.Add(ColumnHeader(i), System.Type.GetType("System." & ColumnType(i)))
+        Next
+        Try
+            For Each line As String In File.ReadAllLines(ListViewFileName)
+                Dim Fields() As String = line.Split(New Char() {","c, " "c, vbTab}, StringSplitOptions.RemoveEmptyEntries)
+                If Fields.Length = 0 Then Continue For
+                Dim Row As DataRow = Table.NewRow
+                For i As Integer = 0 To Math.Min(Fields.Length, ColumnHeader.Length) - 1
+                    Row(i) = Convert.ChangeType(Fields(i), Table.Columns(i).DataType, CultureInfo.InvariantCulture)
+                Next
+                Table.Rows.Add(Row)
+            Next
+        Catch ex As Exception
+            MyErrorMsgBox(ex.Message)
+            Exit Sub
+        End Try
+        myTable = Table
+        Form5.DataGridView1.DataSource = myTable
+        Form5.ComboBox1.Items.Clear()
+        For Each Column As DataColumn In myTable.Columns
+            If Column.DataType IsNot GetType(String) Then Form5.ComboBox1.Items.Add(Column.ColumnName)
+        Next
+        If Form5.ComboBox1.Items.Count > 0 Then Form5.ComboBox1.SelectedIndex = Form5.ComboBox1.Items.Count - 1
+        Form5.Text = Title
+        Form5.MdiParent = Me
+        Form5.Show()
+        Form5.WindowState = FormWindowState.Maximized
+        Form5.Activate()
+    End Sub
+
 End Class

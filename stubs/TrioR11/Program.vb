@@ -1,0 +1,5 @@
+Module Program
+    Function Main() As Integer
+        Return 1
+    End Function
+End Module
