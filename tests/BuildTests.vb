@@ -6,7 +6,9 @@ Public Class BuildTests
     Private Function ExclusionProject() As String
         Dim folder As String = NewFolder()
         File.WriteAllText(Path.Combine(folder, "FrequencyData.txt"), "1 2" & vbLf & "0.5 0.5" & vbLf & "1 2 3" & vbLf & "0.5 0.25 0.25" & vbLf)
-        ProjectPath = folder : NumLoci = 2 : MaxNumAllele = 3
+        File.WriteAllText(Path.Combine(folder, "Parameters.txt"), "NumLoci 2" & vbLf & "NumIndividuals 2" & vbLf & "MaxNumAllele 3" & vbLf)
+        File.WriteAllText(Path.Combine(folder, "RelatednessEstimates.txt"), "")
+        Assert.True(MainForm.OpenProject(folder))
         Return folder
     End Function
 

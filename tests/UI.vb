@@ -41,27 +41,29 @@ Module UI
 
     ''' <summary>The texts of the message boxes answered since the last Answer call.</summary>
     Public ReadOnly Messages As New List(Of String)
-    Private Answers As New Queue(Of String)
+    Private Answers As New Queue(Of Object)
     Private WithEvents Closer As Windows.Forms.Timer
 
     ''' <summary>
     ''' From now on answers each message box (and any modal dialog) as it appears: with the next of
-    ''' the given button texts, else by closing it.
+    ''' the next answer given: a button's text to click, or an Action(Of Form) to run on it; else
+    ''' by closing it.
     ''' </summary>
-    Public Sub Answer(ByVal ParamArray buttons() As String)
+    Public Sub Answer(ByVal ParamArray answersGiven() As Object)
         Messages.Clear()
-        Answers = New Queue(Of String)(buttons)
+        Answers = New Queue(Of Object)(answersGiven)
         If Closer Is Nothing Then Closer = New Windows.Forms.Timer With {.Interval = 100}
         Closer.Start()
     End Sub
 
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Modal Then Continue For
+            If Not f.Modal OrElse Not f.Visible Then Continue For
             Dim field As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             Messages.Add(If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text))
-            Dim wanted As String = If(Answers.Count > 0, Answers.Dequeue, Nothing)
-            Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) wanted IsNot Nothing AndAlso b.Text.Replace("&", "") = wanted)
+            Dim wanted As Object = If(Answers.Count > 0, Answers.Dequeue, Nothing)
+            If TypeOf wanted Is Action(Of Form) Then CType(wanted, Action(Of Form))(f) : Continue For
+            Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) TypeOf wanted Is String AndAlso b.Text.Replace("&", "") = CStr(wanted))
             If button IsNot Nothing Then button.PerformClick() Else f.Close()
         Next
     End Sub

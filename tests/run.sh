@@ -6,7 +6,7 @@ cd "$(dirname "$0")/.."
 dotnet build tests/Coancestry.Tests.vbproj -nologo -v q || exit 1
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 mkdir -p tests/results
-MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/Coancestry.Tests.dll -parallel none -xml tests/results/results.xml
+MONO_IOMAP=all xvfb-run -a mono "$runner" tests/bin/Debug/Coancestry.Tests.dll -parallel none -noshadow -xml tests/results/results.xml
 rc=$?
 total=$(grep -o 'total="[0-9]*"' tests/results/results.xml | head -1 | grep -o '[0-9]*')
 failed=$(grep -o 'failed="[0-9]*"' tests/results/results.xml | head -1 | grep -o '[0-9]*')
