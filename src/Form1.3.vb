@@ -121,6 +121,7 @@ Partial Public Class Form1
         Form7TextBoxText(2) = Now.ToString : Form7TextBoxText(3) = ""
         MyProcessRunning = True
         ProjectSelectedChanged()
+        Dim UIThread As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
         Dim Reader As New Threading.Thread(
             Sub()
                 Dim Line As String = Proc.StandardOutput.ReadLine
@@ -135,7 +136,7 @@ Partial Public Class Form1
                     Line = Proc.StandardOutput.ReadLine
                 Loop
                 Proc.WaitForExit()
-                Me.BeginInvoke(Sub() RunFinished(Proc, LastMessage))
+                UIThread.Post(Sub(state) RunFinished(Proc, LastMessage), Nothing)
             End Sub)
         Reader.IsBackground = True
         Reader.Start()
