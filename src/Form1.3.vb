@@ -324,6 +324,7 @@ Partial Public Class Form1
 
     Private Sub RelatednessPlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DryadicToolStripMenuItem.Click, WangToolStripMenuItem.Click, LiLynchToolStripMenuItem.Click, LynchRitlandToolStripMenuItem.Click, RitlandToolStripMenuItem.Click, QuellerGoodnightToolStripMenuItem.Click, DryadicToolStripMenuItem1.Click, TruthSimulatedToolStripMenuItem.Click
         Dim Estimator As Integer = ToolStripMenuItem8.DropDownItems.IndexOf(CType(sender, ToolStripItem)) + 1
+        RelatednessGraph.MdiParent = Me
         RelatednessGraph.Show()
         RelatednessGraph.Activate()
         RelatednessGraph.createChart(Estimator)

@@ -95,7 +95,7 @@ Namespace Global.ChartDirector
         Friend Size As Double, Color As Integer
 
         Public Sub addExtraField(ByVal texts() As Double)
-            ExtraField = texts
+            ExtraField = CType(texts.Clone(), Double())
         End Sub
     End Class
 
@@ -154,7 +154,8 @@ Namespace Global.ChartDirector
         End Function
 
         Public Function addScatterLayer(ByVal dataX() As Double, ByVal dataY() As Double, ByVal name As String, ByVal symbol As Integer, ByVal symbolSize As Double, ByVal fillColor As Integer, ByVal edgeColor As Integer) As ScatterLayer
-            Dim layer As New ScatterLayer With {.XData = dataX, .YData = dataY, .Size = symbolSize, .Color = fillColor}
+            ' The data are copied, as the caller goes on filling its arrays.
+            Dim layer As New ScatterLayer With {.XData = CType(dataX.Clone(), Double()), .YData = CType(dataY.Clone(), Double()), .Size = symbolSize, .Color = fillColor}
             Layers.Add(layer)
             Return layer
         End Function

@@ -66,8 +66,9 @@ Public Class ProjectTests
                End Sub)
     End Sub
 
-    Private Function NewProjectForm(ByVal parent As String, ByVal name As String, ByVal simulated As Boolean, ByVal ParamArray files() As String) As Form4
-        Dim form As New Form4
+    ' New Project's form filled in as a user would, then its OK button's work; returns the refusal.
+    Private Function NewProjectForm(ByVal parent As String, ByVal name As String, ByVal simulated As Boolean, ByVal ParamArray files() As String) As String
+        Using form As New Form4
         form.TextBox1.Text = name : form.TextBox2.Text = parent
         form.RadioButton1.Checked = Not simulated : form.RadioButton2.Checked = simulated
         Dim boxes() As TextBox = {form.TextBox3, form.TextBox4, form.TextBox5, form.TextBox6}
@@ -78,7 +79,8 @@ Public Class ProjectTests
             form.CheckedListBox1.SetItemChecked(i, i <> 2)
         Next
         form.CheckBox1.Checked = True : form.TextBox7.Text = "20"
-        Return form
+        Return form.MakeProject()
+        End Using
     End Function
 
     <Fact>
@@ -88,7 +90,7 @@ Public Class ProjectTests
                    Dim parent As String = NewFolder()
                    Dim geno As String = Path.Combine(parent, "geno.txt")
                    File.WriteAllText(geno, "AA1 1 2 3 3" & vbLf & "AA2 1 1 0 0" & vbLf & "BB1 2 2 3 4" & vbLf)
-                   Assert.Equal("", NewProjectForm(parent, "P1", False, geno).MakeProject())
+                   Assert.Equal("", NewProjectForm(parent, "P1", False, geno))
                    Dim folder As String = Path.Combine(parent, "P1")
                    ' Locus 1: 1 1 1 2 2 2 gives 0.5 each; locus 2 (missing left out): 3 3 3 4.
                    Assert.Equal({"1 2", "0.5 0.5", "3 4", "0.75 0.25"}, File.ReadAllLines(Path.Combine(folder, "FrequencyData.txt")))
@@ -105,12 +107,12 @@ Public Class ProjectTests
                    Dim parent As String = NewFolder()
                    Dim geno As String = Path.Combine(parent, "geno.txt"), dyads As String = Path.Combine(parent, "dyads.txt")
                    File.WriteAllText(geno, "AA1 1 2 3 3" & vbLf & "AA2 1 1 0" & vbLf)
-                   Assert.Equal("No project name given!", NewProjectForm(parent, " ", False, geno).MakeProject())
-                   Assert.Contains("AA2 has 3 alleles, not 4", NewProjectForm(parent, "P", False, geno).MakeProject())
+                   Assert.Equal("No project name given!", NewProjectForm(parent, " ", False, geno))
+                   Assert.Contains("AA2 has 3 alleles, not 4", NewProjectForm(parent, "P", False, geno))
                    File.WriteAllText(geno, "AA1 1 2 3 3" & vbLf & "AA2 1 1 0 0" & vbLf)
                    File.WriteAllText(dyads, "AA1 ZZ9" & vbLf)
-                   Assert.Contains("is not a dyad of two known individuals", NewProjectForm(parent, "P", False, geno, "", "", dyads).MakeProject())
-                   Assert.Contains("Could not find", NewProjectForm(parent, "P", False, Path.Combine(parent, "none.txt")).MakeProject())
+                   Assert.Contains("is not a dyad of two known individuals", NewProjectForm(parent, "P", False, geno, "", "", dyads))
+                   Assert.Contains("Could not find", NewProjectForm(parent, "P", False, Path.Combine(parent, "none.txt")))
                    Assert.False(Directory.Exists(Path.Combine(parent, "P")))
                End Sub)
     End Sub
@@ -124,7 +126,7 @@ Public Class ProjectTests
                    File.WriteAllText(freq, "A B C" & vbLf & "0.2 0.3 0.5" & vbLf & "A B" & vbLf & "0.5 0.5" & vbLf)
                    File.WriteAllText(rel, "0 0 0 0 0 0 0 1 0 2" & vbLf & "0 0 0 0 0 0 0 0 1 1" & vbLf)
                    File.WriteAllText(rates, "0.1 0.01" & vbLf & "0 0.02" & vbLf)
-                   Assert.Equal("", NewProjectForm(parent, "S", True, freq, rel, rates).MakeProject())
+                   Assert.Equal("", NewProjectForm(parent, "S", True, freq, rel, rates))
                    Dim folder As String = Path.Combine(parent, "S")
                    Dim par() As String = File.ReadAllLines(Path.Combine(folder, "Parameters.txt"))
                    Assert.Contains("NumLoci 2", par) : Assert.Contains("NumIndividuals 6", par) : Assert.Contains("NumberofDyads 15", par)
@@ -135,7 +137,7 @@ Public Class ProjectTests
                    Assert.True(SimulateGenotype)
                    Assert.Equal(2, TrueRelatednessFamilySize(0)) : Assert.Equal(1.0F, TrueRelatednessValues(1, 8))
                    Assert.True(MainForm.SimulatedRelatednessToolStripMenuItem.Enabled)
-                   Assert.Equal("No relationship file given!", NewProjectForm(parent, "T", True, freq).MakeProject())
+                   Assert.Equal("No relationship file given!", NewProjectForm(parent, "T", True, freq))
                    MainForm.CloseProject()
                End Sub)
     End Sub

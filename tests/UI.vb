@@ -18,8 +18,23 @@ Module UI
         t.IsBackground = True
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
+        ' The forms are disposed on this thread before the process ends, not by the finalizer.
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub(sender, e) DisposeForms()
         Return t
     End Function
+
+    Private Sub DisposeForms()
+        Try
+            Run(Sub()
+                    Dim forms As Object = Coancestry.My.MyProject.Forms
+                    For Each field As FieldInfo In forms.GetType.GetFields(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
+                        Dim f As Form = TryCast(field.GetValue(forms), Form)
+                        If f IsNot Nothing Then f.Dispose()
+                    Next
+                End Sub)
+        Catch ex As Exception
+        End Try
+    End Sub
 
     ''' <summary>Runs the body on the UI thread and rethrows what it threw.</summary>
     Public Sub Run(ByVal body As Action)
@@ -34,7 +49,7 @@ Module UI
                              done.Set()
                          End Try
                      End Sub)
-            If Not done.Wait(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("the test did not end")
+            If Not done.Wait(TimeSpan.FromSeconds(30)) Then Throw New TimeoutException("the test did not end")
         End Using
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
@@ -56,16 +71,22 @@ Module UI
         Closer.Start()
     End Sub
 
+    ' Answers the topmost modal window. An action that clicks should post the click (BeginInvoke),
+    ' so that a message box it raises is answered on a later tick.
     Private Sub Closer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Closer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Modal OrElse Not f.Visible Then Continue For
-            Dim field As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Messages.Add(If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text))
-            Dim wanted As Object = If(Answers.Count > 0, Answers.Dequeue, Nothing)
-            If TypeOf wanted Is Action(Of Form) Then CType(wanted, Action(Of Form))(f) : Continue For
-            Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) TypeOf wanted Is String AndAlso b.Text.Replace("&", "") = CStr(wanted))
-            If button IsNot Nothing Then button.PerformClick() Else f.Close()
-        Next
+        Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If f Is Nothing Then Exit Sub
+        Dim field As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Messages.Add(If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text))
+        Dim wanted As Object = If(Answers.Count > 0, Answers.Dequeue, Nothing)
+        If TypeOf wanted Is Action(Of Form) Then CType(wanted, Action(Of Form))(f) : Exit Sub
+        Dim button As Button = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) TypeOf wanted Is String AndAlso b.Text.Replace("&", "") = CStr(wanted))
+        If button IsNot Nothing Then button.PerformClick() Else f.Close()
+    End Sub
+
+    ''' <summary>Clicks the button once the current event is over.</summary>
+    Public Sub ClickLater(ByVal button As Button)
+        button.BeginInvoke(New Action(AddressOf button.PerformClick))
     End Sub
 
     ''' <summary>A new empty folder for a test.</summary>
@@ -89,7 +110,10 @@ Module UI
 
     ''' <summary>Form1 as the program holds it, with its recent-project list in a test folder.</summary>
     Public Function MainForm() As Coancestry.Form1
+        Dim f As Coancestry.Form1 = Coancestry.My.MyProject.Forms.Form1
+        ' Shown once, as the program shows it (after the five-second about box).
+        If Not f.Visible Then f.Show()
         Coancestry.CurrentDir = ProgramFolder
-        Return Coancestry.My.MyProject.Forms.Form1
+        Return f
     End Function
 End Module
