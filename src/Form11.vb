@@ -318,6 +318,9 @@ Public Class Form11
         workTable(2) = workTable(0).Clone()
 
         Try
+            ' The grid was bound to this table before its columns were added; binding it anew makes
+            ' the grid take the columns also where it does not follow the table's schema (Mono).
+            DataGridView1.DataSource = Nothing
             DataGridView1.DataSource = workTable(0)
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -3,7 +3,7 @@ Imports Coancestry
 Public Class ViewTests
 
     ''' <summary>A project of three individuals with a relatedness file written by hand.</summary>
-    Private Function HandProject() As String
+    Friend Shared Function HandProject() As String
         Dim folder As String = EngineTests.SmallProject()
         File.WriteAllText(Path.Combine(folder, "RelatednessEstimates.txt"),
                           "1,AA1,AA2,AAAA,0.1,0.2,0,0,0,0,0" & vbLf & "2,AA1,BB1,AABB,0.3,0.2,0,0,0,0,0" & vbLf & "3,AA2,BB1,AABB,0.5,0.5,0,0,0,0,0" & vbLf)
@@ -112,7 +112,7 @@ Public Class ViewTests
                End Sub)
     End Sub
 
-    Private Function Plot(ByVal draw As Action) As String
+    Friend Shared Function Plot(ByVal draw As Action) As String
         Dim out As New StringWriter, old As TextWriter = Console.Out
         Console.SetOut(out)
         Try
