@@ -413,12 +413,20 @@ Partial Public Class Form1
 
     Private Sub PageSetupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PageSetupToolStripMenuItem.Click
         PageSetupDialog1.Document = PrintDocument1
-        PageSetupDialog1.ShowDialog()
+        Try
+            PageSetupDialog1.ShowDialog()
+        Catch ex As Exception
+            MyErrorMsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
         PrintPreviewDialog1.Document = PrintDocument1
-        PrintPreviewDialog1.ShowDialog()
+        Try
+            PrintPreviewDialog1.ShowDialog()
+        Catch ex As Exception
+            MyErrorMsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Sub PrintToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem1.Click, PrintToolStripButton.Click

@@ -1,0 +1,84 @@
+Imports Coancestry
+Imports System.Drawing.Printing
+
+Public Class FileTests
+
+    Private Shared Function ShowText(ByVal text As String) As String
+        Dim file As String = Path.Combine(NewFolder(), "notes.txt")
+        IO.File.WriteAllText(file, text)
+        Form10TextBoxFileName = file
+        Forms.Form10.ShowFile()
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub SaveAndSaveAsWriteTheActiveListOrText()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   Dim folder As String = EngineTests.SmallProject()
+                   Assert.True(f.OpenProject(folder))
+                   f.GenotypeToolStripMenuItem.PerformClick()
+                   Dim copy As String = Path.Combine(folder, "copy.txt")
+                   f.SaveActiveChild(copy)
+                   Assert.Equal({"AA1 1 2 3 4 ", "AA2 1 2 3 5 ", "BB1 1 1 0 0 "}, IO.File.ReadAllLines(copy))
+                   Dim file As String = ShowText("one" & vbLf)
+                   Forms.Form10.TextBox1.Text = "two"
+                   f.ToolStripMenuItem1.PerformClick()
+                   Assert.Equal("two", IO.File.ReadAllText(file))
+                   Dim other As String = Path.Combine(folder, "other.txt")
+                   f.SaveActiveChild(other)
+                   Assert.Equal("two", IO.File.ReadAllText(other))
+                   Assert.Equal(other, Forms.Form10.Text) : Assert.Equal(other, Form10TextBoxFileName)
+                   f.CloseProject()
+               End Sub)
+    End Sub
+
+    ' Raises PrintDocument1's BeginPrint and PrintPage events on a page of its own (this machine
+    ' has no printer) and counts the pages and lines drawn.
+    Private Shared Function Pages(ByVal f As Form1) As Integer
+        Dim raise As Action(Of String, EventArgs) = Sub(name, args) GetType(PrintDocument).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PrintDocument1, {args})
+        raise("OnBeginPrint", New PrintEventArgs)
+        Dim count As Integer = 0
+        Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
+            Dim e As PrintPageEventArgs
+            Do
+                e = New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                raise("OnPrintPage", e)
+                count += 1
+            Loop While e.HasMorePages AndAlso count < 10
+        End Using
+        Return count
+    End Function
+
+    <Fact>
+    Public Sub PrintingLaysTheActiveTextOutPageAfterPage()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   ShowText("a" & vbCrLf & "b" & vbCrLf & "c")
+                   Assert.Equal({"a", "b", "c"}, f.ActiveChildText.Split({vbCrLf}, StringSplitOptions.None))
+                   Assert.Equal(1, Pages(f))
+                   ShowText(String.Join(vbCrLf, Enumerable.Range(1, 100)))
+                   Assert.Equal(2, Pages(f))
+                   Forms.Form10.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CopyPutsTheListOnTheClipboardAndTheToolbarFollowsTheActiveWindow()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   Assert.True(f.OpenProject(EngineTests.SmallProject()))
+                   f.GenotypeToolStripMenuItem.PerformClick()
+                   Assert.True(f.SaveToolStripButton.Enabled) : Assert.True(f.CopyToolStripButton.Enabled)
+                   f.CopyToolStripButton.PerformClick()
+                   Assert.StartsWith("1" & vbTab & "2" & vbTab & "3" & vbTab & "4" & vbTab & "5" & vbTab & vbCrLf & "AA1" & vbTab & "1" & vbTab, Clipboard.GetText())
+                   f.ExclusionProbabilityToolStripMenuItem.Enabled = True
+                   IO.File.WriteAllText(Path.Combine(ProjectPath, "ExclusionProb.txt"), "1 0.5 0.5 0.5" & vbLf)
+                   f.ExclusionProbabilityToolStripMenuItem.PerformClick()
+                   Assert.Same(Forms.Form5, f.ActiveMdiChild)
+                   Assert.False(f.SaveToolStripButton.Enabled) : Assert.False(f.PasteToolStripButton.Enabled)
+                   f.CloseProject()
+               End Sub)
+    End Sub
+
+End Class
