@@ -42,7 +42,8 @@ Namespace Global.ChartDirector
 
         ' Pixel position of value v on an axis that runs from p0 to p1.
         Friend Function ToPixel(ByVal v As Double, ByVal p0 As Double, ByVal p1 As Double) As Double
-            Dim a As Double = p0 + StartMargin, b As Double = p1 - EndMargin
+            Dim dir As Integer = Math.Sign(p1 - p0)
+            Dim a As Double = p0 + dir * StartMargin, b As Double = p1 - dir * EndMargin
             If High = Low Then Return a
             Return a + (v - Low) / (High - Low) * (b - a)
         End Function
@@ -203,15 +204,18 @@ Namespace Global.ChartDirector
                     End Using
                 Next
                 g.DrawRectangle(Pens.Black, Area.Left, Area.Top, Area.Width, Area.Height)
+                ' A label too close to the one before it is left out.
+                Dim last As Single = Single.MinValue
                 For Each v As Double In XAxisValue.Ticks
-                    Dim px As Single = CSng(PointX(v))
+                    Dim px As Single = CSng(PointX(v)), size As SizeF = g.MeasureString(v.ToString, font)
                     g.DrawLine(Pens.Black, px, Area.Top + Area.Height, px, Area.Top + Area.Height + 3)
-                    g.DrawString(v.ToString, font, Brushes.Black, px - 4, Area.Top + Area.Height + 4)
+                    If px - size.Width / 2 > last Then g.DrawString(v.ToString, font, Brushes.Black, px - size.Width / 2, Area.Top + Area.Height + 4) : last = px + size.Width / 2
                 Next
+                last = Single.MaxValue
                 For Each v As Double In YAxisValue.Ticks
-                    Dim py As Single = CSng(PointY(v))
+                    Dim py As Single = CSng(PointY(v)), size As SizeF = g.MeasureString(v.ToString, font)
                     g.DrawLine(Pens.Black, Area.Left - 3, py, Area.Left, py)
-                    g.DrawString(v.ToString, font, Brushes.Black, 2, py - 6)
+                    If py + size.Height / 2 < last Then g.DrawString(v.ToString, font, Brushes.Black, Area.Left - 4 - size.Width, py - size.Height / 2) : last = py - size.Height / 2
                 Next
                 For Each contour As ContourLayer In Contours
                     Dim ca As ColorAxis = contour.ColorAxisValue
@@ -223,9 +227,10 @@ Namespace Global.ChartDirector
                         End Using
                     Next
                     g.DrawRectangle(Pens.Black, ca.X, ca.Y, 10, ca.Length)
+                    last = Single.MaxValue
                     For Each v As Double In ca.Ticks
-                        Dim py As Single = CSng(ca.ToPixel(v, ca.Y + ca.Length, ca.Y))
-                        g.DrawString(v.ToString("0.###"), font, Brushes.Black, ca.X + 13, py - 6)
+                        Dim py As Single = CSng(ca.ToPixel(v, ca.Y + ca.Length, ca.Y)), size As SizeF = g.MeasureString(v.ToString("0.###"), font)
+                        If py + size.Height / 2 < last Then g.DrawString(v.ToString("0.###"), font, Brushes.Black, ca.X + 13, py - size.Height / 2) : last = py - size.Height / 2
                     Next
                 Next
                 g.DrawString("unregistered", font, Brushes.Gray, 2, H - 12)
