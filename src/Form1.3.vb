@@ -199,6 +199,11 @@ Partial Public Class Form1
             Form3.ListView1.Columns.Add(i.ToString, ListViewColumnWidth)
         Next
         LoadListViewFile(Form3.ListView1, Cols, Rows, False)
+        ' The column pass reads only the first line of Form3's file; longer lines get columns too.
+        Dim Widest As Integer = Form3.ListView1.Items.Cast(Of ListViewItem).Select(Function(Item) Item.SubItems.Count).DefaultIfEmpty(0).Max
+        For i As Integer = Form3.ListView1.Columns.Count + 1 To Widest
+            Form3.ListView1.Columns.Add(i.ToString, ListViewColumnWidth)
+        Next
         Form3.Tag = ListViewFileName
         Form3.Text = Title & " (" & FileName & ")"
         Form3.MdiParent = Me
