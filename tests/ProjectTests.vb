@@ -56,10 +56,10 @@ Public Class ProjectTests
                    Next
                    Assert.Equal({"/p/g", "/p/f", "/p/e", "/p/d", "/p/a", "/p/c"}, File.ReadAllLines(Path.Combine(CurrentDir, "RecentProjects.txt")))
                    Assert.Equal("/p/g", f.Project1ToolStripMenuItem.Text)
-                   Assert.True(f.Project6ToolStripMenuItem.Available OrElse f.Project6ToolStripMenuItem.Visible OrElse NumberRecentProjects = 6)
+                   Assert.Equal(6, NumberRecentProjects) : Assert.True(f.Project6ToolStripMenuItem.Available)
                    File.WriteAllLines(Path.Combine(CurrentDir, "RecentProjects.txt"), {"/gone"})
                    f.LoadRecentProjects()
-                   Assert.Equal(1, NumberRecentProjects)
+                   Assert.Equal(1, NumberRecentProjects) : Assert.False(f.Project2ToolStripMenuItem.Available)
                    UI.Answer()
                    f.Project1ToolStripMenuItem.PerformClick()
                    Assert.Contains("no longer exists", UI.Messages.Single)

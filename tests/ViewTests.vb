@@ -62,7 +62,7 @@ Public Class ViewTests
                        Assert.Equal(CDbl(Val(lines(0).Last)), CDbl(f.myTable.Rows(0).ItemArray.Last))
                        Assert.All(f.myTable.Columns.Cast(Of DataColumn), Sub(c) Assert.Matches("^[A-Za-z0-9_]+$", c.ColumnName))
                    Next
-                   Assert.Equal("D8DyadML", f.myTable.Columns(f.myTable.Columns.Count - 1).ColumnName.Replace("D9DyadML_H", "D8DyadML"))
+                   Assert.Equal("D9DyadML_H", f.myTable.Columns(f.myTable.Columns.Count - 1).ColumnName)
                    f.CloseProject()
                End Sub)
     End Sub
