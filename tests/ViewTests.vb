@@ -150,7 +150,7 @@ Public Class ViewTests
     End Sub
 
     <Fact>
-    Public Sub TheTrianglePlotTakesDelta7AndDelta8InPercent()
+    Public Sub TheTriangleAndContourPlotsTakeDelta7AndDelta8()
         UI.Run(Sub()
                    Dim folder As String = EngineTests.SmallProject(0)
                    Assert.Equal(0, EngineTests.RunEngine(folder))
@@ -168,6 +168,15 @@ Public Class ViewTests
                    Dim text As String = Plot(Sub() Forms.Form5.Button5.PerformClick())
                    Assert.Contains("Estimates unavailable from the selected estimator!", UI.Messages)
                    Assert.Contains("Curve 1 (3 points): (50, 50) (0, 0) (0, 0)", text)
+                   ' The contour plot: Delta7, Delta8 and 1 - Delta7 - Delta8 of each dyad.
+                   UI.Answer(New Action(Of Form)(Sub(dialog)
+                                                     f9.RadioButton2.Checked = True
+                                                     f9.ListBox1.SelectedIndex = 0
+                                                     ClickLater(f9.Button1)
+                                                 End Sub))
+                   text = Plot(Sub() Forms.Form5.Button5.PerformClick())
+                   Assert.Contains("Contour Plot for TrioML estimator", text)
+                   Assert.Contains("Curve 1 (3 points): (0.5, 0.5, 0) (0, 0, 1) (0, 0, 1)", text)
                    MainForm.CloseProject()
                End Sub)
     End Sub
