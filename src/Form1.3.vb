@@ -81,10 +81,13 @@ Partial Public Class Form1
 
     Private Sub NewProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewProjectToolStripMenuItem.Click, NewToolStripButton.Click
         Form4.ShowDialog()
+        ' Each New Project starts from the form as it first opens.
+        Form4.Dispose()
     End Sub
 
-    ''' <summary>Closes the project's windows and leaves no project selected.</summary>
+    ''' <summary>Stops the project's run, closes its windows and leaves no project selected.</summary>
     Public Sub CloseProject()
+        If MyProcessRunning Then StopRunning()
         For Each Child As Form In Me.MdiChildren
             Child.Close()
         Next
@@ -362,6 +365,7 @@ Partial Public Class Form1
             ElseIf TypeOf ActiveMdiChild Is Form3 Then
                 SavingInput(FileName, Form3.ListView1, ErrorMSG)
                 Form3.Tag = FileName
+                Form3.Text = FileName
             End If
         Catch ex As Exception
             MyErrorMsgBox("Error saving " & FileName & "!" & vbCrLf & ex.Message)
@@ -404,6 +408,8 @@ Partial Public Class Form1
 
     ''' <summary>Lays the lines out page after page in a fixed-width font.</summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+        ' Mono's printer graphics draws the page's hundredths of an inch as points.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
         Using PrintFont As New Font(FontFamily.GenericMonospace, 9)
             Dim LineHeight As Single = PrintFont.GetHeight(e.Graphics)
             Dim y As Single = e.MarginBounds.Top
@@ -426,12 +432,17 @@ Partial Public Class Form1
     End Sub
 
     Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
+        ' Mono's preview prints through a status-dialog controller that it finds on the document (as
+        ' Print leaves it), and leaves its own there: it gets a preview one, and the printing one is put back.
+        Dim Controller As Printing.PrintController = PrintDocument1.PrintController
+        PrintDocument1.PrintController = New Printing.PreviewPrintController
         PrintPreviewDialog1.Document = PrintDocument1
         Try
             PrintPreviewDialog1.ShowDialog()
         Catch ex As Exception
             MyErrorMsgBox(ex.Message)
         End Try
+        PrintDocument1.PrintController = Controller
     End Sub
 
     Private Sub PrintToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem1.Click, PrintToolStripButton.Click
@@ -467,7 +478,11 @@ Partial Public Class Form1
         If TypeOf ActiveMdiChild Is Form10 Then Form10.TextBox1.Paste()
     End Sub
 
-    ''' <summary>The Save, Print, Cut, Copy and Paste buttons light while a Form10 or Form3 is active.</summary>
+    ''' <summary>
+    ''' The Save, Print, Cut, Copy and Paste buttons light while a Form10 or Form3 is active. Mono
+    ''' raises MdiChildActivate only when the program activates a child, so Form1_Load also hands
+    ''' this to Application.Idle.
+    ''' </summary>
     Private Sub Form1_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MdiChildActivate
         Dim Editable As Boolean = TypeOf ActiveMdiChild Is Form10 OrElse TypeOf ActiveMdiChild Is Form3
         SaveToolStripButton.Enabled = Editable

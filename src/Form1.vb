@@ -51,6 +51,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        ' Under Mono the main form is on screen already while Load runs: it is hidden until the
+        ' about screen has closed.
+        Me.Hide()
         AboutBox1.Show()
         AboutBox1.Activate()
         ' Lets the about screen paint before the timed wait starts.
@@ -62,6 +65,7 @@ Partial Public Class Form1
             Application.DoEvents()
         End While
         AboutBox1.Close()
+        Me.Show()
 
         ' Read here, before any file dialog has run, so it holds the directory the program started
         ' from.
@@ -78,6 +82,7 @@ Partial Public Class Form1
         ' system culture. With en-GB, 0.25 formats and parses as "0.25" rather than "0,25". False
         ' ignores the user's own regional overrides.
         If CultureInfo.CurrentCulture.Name <> "en-GB" Then System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-GB", False)
+        AddHandler Application.Idle, AddressOf Form1_MdiChildActivate
 
     End Sub
 

@@ -124,7 +124,7 @@ Public Class Form11
             End If
             If myindex = -1 Then
                 MyErrorMsgBox("No estimates available from the selected estimator!" & vbCrLf & "Please select the estimator again.")
-                TabControl1.SelectedIndex = 0
+                SendToPage(e, 0)
                 Exit Sub
             End If
         End If
@@ -132,11 +132,13 @@ Public Class Form11
         If TabControl1.SelectedIndex = 2 And ReSetPage1 <> 2 Then
             If ReSetPage1 = 0 Then
                 MyErrorMsgBox("Input incomplete on page 2!")
-                TabControl1.SelectedIndex = 1
+                SendToPage(e, 1)
+                Exit Sub
             ElseIf ReSetPage1 = 1 Then
                 If DataGridView2.Rows.Count = 0 OrElse DataGridView3.Rows.Count = 0 Then
                     MyErrorMsgBox("Input incomplete on page 2!")
-                    TabControl1.SelectedIndex = 1
+                    SendToPage(e, 1)
+                    Exit Sub
                 Else
                     ReSetPage1 = 2
                 End If
@@ -157,7 +159,7 @@ Public Class Form11
                 CheckduplicationPassedQ(0) = PassCheck
                 If Not PassCheck Then
                     If MsgBox("There are duplicated rows within grouping 1." & vbCrLf & "Proceed anyway?", MsgBoxStyle.YesNo, "Inquiry") = vbNo Then
-                        TabControl1.SelectedIndex = 1
+                        SendToPage(e, 1)
                         Exit Sub
                     Else
                         CheckduplicationPassedQ(0) = True
@@ -173,7 +175,7 @@ Public Class Form11
                 CheckduplicationPassedQ(1) = PassCheck
                 If Not PassCheck Then
                     If MsgBox("There are duplicated rows within grouping 2." & vbCrLf & "Proceed anyway?", MsgBoxStyle.YesNo, "Inquiry") = vbNo Then
-                        TabControl1.SelectedIndex = 1
+                        SendToPage(e, 1)
                         Exit Sub
                     Else
                         CheckduplicationPassedQ(1) = True
@@ -182,6 +184,15 @@ Public Class Form11
             End If
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Refuses the page being selected and selects the given one once the event is over: Mono
+    ''' shows the refused page after the event even where the event has selected another one.
+    ''' </summary>
+    Private Sub SendToPage(ByVal e As TabControlCancelEventArgs, ByVal Page As Integer)
+        e.Cancel = True
+        BeginInvoke(New Action(Sub() TabControl1.SelectedIndex = Page))
     End Sub
 
     ''' <summary>
@@ -625,8 +636,10 @@ Public Class Form11
             If deleteRows.Count = .Rows.Count Then
                 DisposeWorkTable(NumWorkTable)
             ElseIf deleteRows.Count < 1000 Then
-                For Each row In deleteRows
-                    .Rows.Remove(row)
+                ' The rows leave the table itself: under Mono the bound grid drops its last row
+                ' instead of the one given.
+                For Each Item As DataRow In deleteRows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView).Row).ToList
+                    workTable(NumWorkTable).Rows.Remove(Item)
                 Next
             Else
 
@@ -998,14 +1011,15 @@ Public Class Form11
             Array.Clear(MyWorkObs, 0, 3)
             m0 = Columni
             For j = 0 To SampleSize(0) - 1
-                ' After the decrement ivar falls in 0..m0. Moving tempind(m0) into the used slot
-                ' shrinks the live range, so no value is drawn twice in one replicate.
-                m0 -= 1 : ivar = CInt(Math.Round(Rnd() * m0))
+                ' After the decrement ivar falls in 0..m0, each with equal chance. Moving
+                ' tempind(m0) into the used slot shrinks the live range, so no value is drawn twice
+                ' in one replicate.
+                m0 -= 1 : ivar = CInt(Int(Rnd() * (m0 + 1.0)))
                 MyWorkObs(0) += myval(tempind(ivar))
                 tempind(ivar) = tempind(m0)
             Next
             For j = 0 To SampleSize(permuP) - 1
-                m0 -= 1 : ivar = CInt(Math.Round(Rnd() * m0))
+                m0 -= 1 : ivar = CInt(Int(Rnd() * (m0 + 1.0)))
                 MyWorkObs(permuP) += myval(tempind(ivar))
                 tempind(ivar) = tempind(m0)
             Next

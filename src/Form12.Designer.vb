@@ -143,6 +143,7 @@ Partial Class Form12
         Me.Controls.Add(Me.simpleBrowserStatusStrip)
         Me.Controls.Add(Me.simpleBrowserToolStrip)
         Me.Controls.Add(Me.WebBrowser1)
+        Me.KeyPreview = True
         Me.Name = "Form12"
         Me.Text = "User's Guide to Coancestry"
         Me.simpleBrowserToolStrip.ResumeLayout(False)

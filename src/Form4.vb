@@ -159,10 +159,9 @@ Public Class Form4
             Freq.AppendLine(String.Join(" ", Freqs(l).Select(Function(x) x.ToString("0.######", CultureInfo.InvariantCulture))))
         Next
         If Not Files.ContainsKey("FrequencyData.txt") Then Files("FrequencyData.txt") = Freq.ToString
-        Dim MostAlleles As Integer = Names.Max(Function(v) v.Length)
         Dim Methods As String = String.Join(" ", Enumerable.Range(0, 7).Select(Function(i) If(CheckedListBox1.GetItemChecked(i), "1", "0")))
         Dim Par As New Text.StringBuilder
-        Par.AppendLine("NumLoci " & Loci).AppendLine("NumIndividuals " & Individuals).AppendLine("MaxNumAllele " & MostAlleles)
+        Par.AppendLine("NumLoci " & Loci).AppendLine("NumIndividuals " & Individuals).AppendLine("MaxNumAllele " & Names.Max(Function(v) v.Length))
         Par.AppendLine("SimulateGenotype " & If(RadioButton2.Checked, 1, 0)).AppendLine("ConstrainF " & If(CheckBox1.Checked, 0, 1))
         Par.AppendLine("BootsSamples " & Boots).AppendLine("AllDyads " & If(AllPairs, 1, 0)).AppendLine("NumberofDyads " & Dyads)
         Par.AppendLine("RMethod " & Methods)
@@ -177,13 +176,6 @@ Public Class Form4
             Return ex.Message
         End Try
 
-        NumAllele = Names.Select(Function(v) v.Length).ToArray
-        ReDim Allele(Loci - 1, MostAlleles - 1), AlleleFre(Loci - 1, MostAlleles - 1)
-        For l As Integer = 0 To Loci - 1
-            For k As Integer = 0 To Names(l).Length - 1
-                Allele(l, k) = Names(l)(k) : AlleleFre(l, k) = Freqs(l)(k)
-            Next
-        Next
         Form1.OpenProject(Folder)
         Return ""
     End Function

@@ -24,7 +24,9 @@ Public Class Form5
         Cursor.Current = Cursors.WaitCursor
 
         Dim filter As String
-        filter = ComboBox1.SelectedItem & ">='" & CStr(t1) & "' and " & ComboBox1.SelectedItem & "<='" & CStr(t2) & "'"
+        ' The column name goes in brackets (with \ and ] escaped), so that any name works there.
+        Dim Column As String = "[" & CStr(ComboBox1.SelectedItem).Replace("\", "\\").Replace("]", "\]") & "]"
+        filter = Column & ">='" & CStr(t1) & "' and " & Column & "<='" & CStr(t2) & "'"
         ' The filter always runs against the full Form1.myTable, so repeated filters replace each
         ' other instead of narrowing the rows shown.
         DataGridView1.DataSource = New DataView(Form1.myTable, filter, "", DataViewRowState.CurrentRows)
@@ -278,9 +280,11 @@ Public Class Form5
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
-        ' Listview indices below 28 are drawn as 2D charts. All others use the Delta7/Delta8
-        ' plots.
-        If Form5ListviewIndex < 28 Then
+        ' Listview indices below 28 are drawn as 2D charts. The exclusion probabilities (210) have
+        ' no graph. All others use the Delta7/Delta8 plots.
+        If Form5ListviewIndex = 210 Then
+            MsgBox("No graph is available for the exclusion probabilities!", MsgBoxStyle.Exclamation, "Error Information")
+        ElseIf Form5ListviewIndex < 28 Then
             TwoDimentionGraph()
         Else
             ThreeDimentionGraph()
@@ -310,8 +314,7 @@ Public Class Form5
         End If
 
         Dim p As New DPLOT
-        ' The row count comes from the grid, but the values are read by position from
-        ' Form1.myTable.
+        ' The rows and their values come from the grid, so a filtered table plots the rows shown.
         Dim rows As Integer = DataGridView1.Rows.Count
         ReDim t(rows - 1)
         ReDim d(rows - 1)
@@ -339,7 +342,7 @@ Public Class Form5
 
             Dim id1 As Integer = StartCol + idx2
             For idx3 = 0 To rows - 1
-                t(idx3) = CDbl(Form1.myTable.Rows(idx3)(id1))
+                t(idx3) = CDbl(DataGridView1.Rows(idx3).Cells(id1).Value)
                 If t(idx3) < x(0) Then x(0) = t(idx3)
                 If t(idx3) > y(0) Then y(0) = t(idx3)
             Next
@@ -367,7 +370,7 @@ Public Class Form5
                     Dim offset As Integer = (idx - 1) * rows
 
                     For idx3 = 0 To rows - 1
-                        d(offset + idx3) = CDbl(Form1.myTable.Rows(idx3)(id2))
+                        d(offset + idx3) = CDbl(DataGridView1.Rows(idx3).Cells(id2).Value)
                         If d(offset + idx3) < x1 Then x1 = d(offset + idx3)
                         If d(offset + idx3) > y1 Then y1 = d(offset + idx3)
                     Next
@@ -401,7 +404,7 @@ Public Class Form5
                 ReDim Preserve d(idx * rows - 1)
                 Dim offset As Integer = (idx - 1) * rows
                 For idx3 = 0 To rows - 1
-                    d(offset + idx3) = CDbl(Form1.myTable.Rows(idx3)(id2))
+                    d(offset + idx3) = CDbl(DataGridView1.Rows(idx3).Cells(id2).Value)
                     If d(offset + idx3) < x1 Then x1 = d(offset + idx3)
                     If d(offset + idx3) > y1 Then y1 = d(offset + idx3)
                 Next

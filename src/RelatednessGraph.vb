@@ -184,10 +184,10 @@ Public Class RelatednessGraph
                     ZIdx(index2, 0) = x + yStartEnd(0)
                     ZIdx(index2, 1) = y + xStartEnd(0)
                 End If
-                ' The diagonal is left out of zMin/zMax so the zero self-cells do not stretch the
-                ' colour scale.
-                If x = y Then
-                    ' Do nothing on the diagonal
+                ' The cells of an individual with itself are left out of zMin/zMax so the zero
+                ' self-cells do not stretch the colour scale.
+                If ZIdx(index2, 0) = ZIdx(index2, 1) Then
+                    ' Do nothing on a self-cell
                 Else
                     If dataZ(index2) < zMin Then
                         zMin = dataZ(index2)

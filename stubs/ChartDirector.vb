@@ -238,23 +238,28 @@ Namespace Global.ChartDirector
             Return bmp
         End Function
 
-        ' Saves the picture in the format of the file's extension (jpg, bmp, gif, png, svg, pdf).
+        ' Saves the picture in the format of the file's extension (jpg, bmp, gif, png, svg, pdf);
+        ' False when the file cannot be written.
         Public Function makeChart(ByVal filename As String) As Boolean
-            Using bmp As Bitmap = Draw(), ms As New IO.MemoryStream
-                Select Case IO.Path.GetExtension(filename).ToLowerInvariant
-                    Case ".jpg", ".jpeg" : bmp.Save(filename, ImageFormat.Jpeg)
-                    Case ".bmp" : bmp.Save(filename, ImageFormat.Bmp)
-                    Case ".gif" : bmp.Save(filename, ImageFormat.Gif)
-                    Case ".png" : bmp.Save(filename, ImageFormat.Png)
-                    Case ".svg"
-                        bmp.Save(ms, ImageFormat.Png)
-                        IO.File.WriteAllText(filename, String.Format("<svg xmlns=""http://www.w3.org/2000/svg"" width=""{0}"" height=""{1}""><image width=""{0}"" height=""{1}"" href=""data:image/png;base64,{2}""/></svg>", W, H, Convert.ToBase64String(ms.ToArray)))
-                    Case ".pdf"
-                        bmp.Save(ms, ImageFormat.Jpeg)
-                        WritePdf(filename, ms.ToArray)
-                    Case Else : Return False
-                End Select
-            End Using
+            Try
+                Using bmp As Bitmap = Draw(), ms As New IO.MemoryStream
+                    Select Case IO.Path.GetExtension(filename).ToLowerInvariant
+                        Case ".jpg", ".jpeg" : bmp.Save(filename, ImageFormat.Jpeg)
+                        Case ".bmp" : bmp.Save(filename, ImageFormat.Bmp)
+                        Case ".gif" : bmp.Save(filename, ImageFormat.Gif)
+                        Case ".png" : bmp.Save(filename, ImageFormat.Png)
+                        Case ".svg"
+                            bmp.Save(ms, ImageFormat.Png)
+                            IO.File.WriteAllText(filename, String.Format("<svg xmlns=""http://www.w3.org/2000/svg"" width=""{0}"" height=""{1}""><image width=""{0}"" height=""{1}"" href=""data:image/png;base64,{2}""/></svg>", W, H, Convert.ToBase64String(ms.ToArray)))
+                        Case ".pdf"
+                            bmp.Save(ms, ImageFormat.Jpeg)
+                            WritePdf(filename, ms.ToArray)
+                        Case Else : Return False
+                    End Select
+                End Using
+            Catch ex As Exception
+                Return False
+            End Try
             Return True
         End Function
 
