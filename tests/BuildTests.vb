@@ -37,6 +37,23 @@ Public Class BuildTests
     End Sub
 
     <Fact>
+    Public Sub TheExclusionViewFiltersOnItsColumnsAndRefusesAGraph()
+        UI.Run(Sub()
+                   ExclusionProject()
+                   MainForm.ExclusionProbabilityToolStripMenuItem.PerformClick()
+                   Dim f5 As Form5 = Forms.Form5
+                   f5.ComboBox1.SelectedItem = "PE1(1ParentKnown)"
+                   f5.TextBox1.Text = "0.1" : f5.TextBox2.Text = "0.2" : f5.Button1.PerformClick()
+                   ' PE1 is 0.1875 at locus 1 only.
+                   Assert.Equal({"1"}, f5.DataGridView1.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                   UI.Answer()
+                   f5.Button5.PerformClick()
+                   Assert.Equal({"No graph is available for the exclusion probabilities!"}, UI.Messages)
+                   f5.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ExclusionProbabilityReportsABadFrequencyFileAndLeavesNoFile()
         UI.Run(Sub()
                    Dim folder As String = ExclusionProject()

@@ -120,4 +120,19 @@ Public Class EngineTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub CloseProjectDuringARunStopsTheEngine()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   Assert.True(f.OpenProject(SmallProject(2000000)))
+                   f.StartRunningToolStripMenuItem.PerformClick()
+                   Dim engine As Process = CType(GetType(Form1).GetField("EngineProcess", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Process)
+                   f.ToolStripMenuItem3.PerformClick()
+                   Assert.True(engine.WaitForExit(5000))
+                   Assert.True(f.OpenProject(SmallProject()))
+                   Assert.True(f.StartRunningToolStripMenuItem.Enabled) : Assert.False(f.StopRunningToolStripMenuItem.Enabled)
+                   f.CloseProject()
+               End Sub)
+    End Sub
+
 End Class

@@ -64,6 +64,35 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub PrintPreviewLeavesTheDocumentItsPrintingController()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   ShowText("a")
+                   Dim printing As PrintController = f.PrintDocument1.PrintController
+                   ' Closes the preview, or the message that no printer is installed.
+                   UI.Answer()
+                   f.PrintToolStripMenuItem.PerformClick()
+                   Assert.Same(printing, f.PrintDocument1.PrintController)
+                   Forms.Form10.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EnterInTheGuidesAddressBoxGoesThere()
+        UI.Run(Sub()
+                   MainForm.GuideToolStripMenuItem.PerformClick()
+                   Dim g As Form12 = Forms.Form12
+                   g.browserAddressTextBox.Text = "no address"
+                   UI.Answer()
+                   ' The Enter key's character as the address box receives it.
+                   Dim box As TextBox = g.browserAddressTextBox.TextBox
+                   GetType(Control).GetMethod("ProcessKeyMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(13), IntPtr.Zero)})
+                   Assert.Equal({"Invalid Url."}, UI.Messages)
+                   g.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub CopyPutsTheListOnTheClipboardAndTheToolbarFollowsTheActiveWindow()
         UI.Run(Sub()
                    Dim f As Form1 = MainForm()

@@ -39,12 +39,13 @@ Public Class GroupTests
                    f11.TabControl1.SelectedIndex = 1
                    Assert.Equal(3, f11.DataGridView1.Rows.Count)
                    SelectRows(f11.DataGridView1, 0) : f11.Button1.PerformClick()
-                   SelectRows(f11.DataGridView1, 1, 2) : f11.Button2.PerformClick()
                    SelectRows(f11.DataGridView1, 0) : f11.Button2.PerformClick()
+                   SelectRows(f11.DataGridView1, 1, 2) : f11.Button2.PerformClick()
                    Assert.Equal(3, f11.DataGridView3.Rows.Count)
-                   ' Back out of group 2 again.
-                   SelectRows(f11.DataGridView3, 2) : f11.Button4.PerformClick()
-                   Assert.Equal(1, f11.DataGridView2.Rows.Count) : Assert.Equal(2, f11.DataGridView3.Rows.Count)
+                   ' Dyad 1, the first row, backs out of group 2 again.
+                   SelectRows(f11.DataGridView3, 0) : f11.Button4.PerformClick()
+                   Assert.Equal(1, f11.DataGridView2.Rows.Count)
+                   Assert.Equal({"2", "3"}, f11.DataGridView3.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).OrderBy(Function(x) x))
                    f11.TabControl1.SelectedIndex = 2
                    UI.Answer()
                    For Each count As String In {"999", "1000.5", "2000000"}

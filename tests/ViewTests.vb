@@ -89,6 +89,24 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub AFilteredTablePlotsTheRowsItShows()
+        UI.Run(Sub()
+                   HandProject()
+                   MainForm.RelatednessToolStripMenuItem.PerformClick()
+                   Dim f5 As Form5 = Forms.Form5, f8 As Form8 = Forms.Form8
+                   f5.ComboBox1.SelectedItem = "TrioML"
+                   f5.TextBox1.Text = "0.2" : f5.TextBox2.Text = "0.6" : f5.Button1.PerformClick()
+                   UI.Answer(New Action(Of Form)(Sub(dialog)
+                                                     f8.RadioButton1.Checked = True
+                                                     f8.ListBox1.ClearSelected() : f8.ListBox1.SetSelected(0, True)
+                                                     ClickLater(f8.Button1)
+                                                 End Sub))
+                   Assert.Contains("Curve 1 (2 points): (1, 0.3) (2, 0.5)", Plot(Sub() f5.Button5.PerformClick()))
+                   MainForm.CloseProject()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SummaryStatisticsGiveMeansVariancesCorrelationsAndPopulations()
         UI.Run(Sub()
                    HandProject()
@@ -207,6 +225,10 @@ Public Class ViewTests
                    Assert.Equal({"The starting individual on X axis out of the range [1, 4]!",
                                  "The last individual to show on X axis, 5, is greater than the total number of individuals, 4!",
                                  "The input for the starting individual on X axis is not an integer!"}, UI.Messages)
+                   ' X from 2, Y from 1: the colour scale leaves out the self-cells 2-2 and 3-3 alone.
+                   g.TextBox1.Text = "2" : g.TextBox2.Text = "1" : g.TextBox3.Text = "3" : g.Button2.PerformClick()
+                   Dim scale = Function(name As String) CDbl(GetType(RelatednessGraph).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(g))
+                   Assert.Equal(0.1, scale("zMin"), 6) : Assert.Equal(0.6, scale("zMax"), 6)
                    MainForm.CloseProject()
                End Sub)
     End Sub
