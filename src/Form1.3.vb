@@ -387,6 +387,7 @@ Partial Public Class Form1
 
     Private PrintLines() As String
     Private PrintLine As Integer
+    Private PrintPageNumber As Integer
 
     ''' <summary>The active child's text: Form10's text, or Form3's or Form2's list as aligned text.</summary>
     Public Function ActiveChildText() As String
@@ -404,22 +405,29 @@ Partial Public Class Form1
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
         PrintLines = ActiveChildText().Replace(vbCrLf, vbLf).Split(CChar(vbLf))
         PrintLine = 0
+        PrintPageNumber = 0
     End Sub
 
-    ''' <summary>Lays the lines out page after page in a fixed-width font.</summary>
+    ''' <summary>Lays the lines out page after page in a fixed-width font; a print of some pages draws only those.</summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         ' Mono's printer graphics draws the page's hundredths of an inch as points.
         If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        Dim Range As Printing.PrinterSettings = PrintDocument1.PrinterSettings
+        Dim SomePages As Boolean = Range.PrintRange = Printing.PrintRange.SomePages AndAlso Not PrintDocument1.PrintController.IsPreview
         Using PrintFont As New Font(FontFamily.GenericMonospace, 9)
             Dim LineHeight As Single = PrintFont.GetHeight(e.Graphics)
-            Dim y As Single = e.MarginBounds.Top
-            Do While PrintLine < PrintLines.Length AndAlso y + LineHeight <= e.MarginBounds.Bottom
-                e.Graphics.DrawString(PrintLines(PrintLine), PrintFont, Brushes.Black, e.MarginBounds.Left, y)
-                y += LineHeight
-                PrintLine += 1
-            Loop
+            ' The pages before the range are laid out undrawn, on the same sheet.
+            Do
+                PrintPageNumber += 1
+                Dim y As Single = e.MarginBounds.Top
+                Do While PrintLine < PrintLines.Length AndAlso y + LineHeight <= e.MarginBounds.Bottom
+                    If Not SomePages OrElse PrintPageNumber >= Range.FromPage Then e.Graphics.DrawString(PrintLines(PrintLine), PrintFont, Brushes.Black, e.MarginBounds.Left, y)
+                    y += LineHeight
+                    PrintLine += 1
+                Loop
+            Loop While SomePages AndAlso PrintPageNumber < Range.FromPage AndAlso PrintLine < PrintLines.Length
         End Using
-        e.HasMorePages = PrintLine < PrintLines.Length
+        e.HasMorePages = PrintLine < PrintLines.Length AndAlso Not (SomePages AndAlso PrintPageNumber >= Range.ToPage)
     End Sub
 
     Private Sub PageSetupToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PageSetupToolStripMenuItem.Click

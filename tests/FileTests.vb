@@ -34,20 +34,21 @@ Public Class FileTests
     End Sub
 
     ' Raises PrintDocument1's BeginPrint and PrintPage events on a page of its own (this machine
-    ' has no printer) and counts the pages and lines drawn.
-    Private Shared Function Pages(ByVal f As Form1) As Integer
+    ' has no printer), each page on a bitmap of its own, and gives the pages drawn as PNG.
+    Private Shared Function Pages(ByVal f As Form1) As List(Of Byte())
         Dim raise As Action(Of String, EventArgs) = Sub(name, args) GetType(PrintDocument).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.PrintDocument1, {args})
         raise("OnBeginPrint", New PrintEventArgs)
-        Dim count As Integer = 0
-        Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)
-            Dim e As PrintPageEventArgs
-            Do
+        Dim drawn As New List(Of Byte())
+        Dim e As PrintPageEventArgs
+        Do
+            Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page), png As New MemoryStream
                 e = New PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
                 raise("OnPrintPage", e)
-                count += 1
-            Loop While e.HasMorePages AndAlso count < 10
-        End Using
-        Return count
+                page.Save(png, Imaging.ImageFormat.Png)
+                drawn.Add(png.ToArray)
+            End Using
+        Loop While e.HasMorePages AndAlso drawn.Count < 10
+        Return drawn
     End Function
 
     <Fact>
@@ -56,9 +57,25 @@ Public Class FileTests
                    Dim f As Form1 = MainForm()
                    ShowText("a" & vbCrLf & "b" & vbCrLf & "c")
                    Assert.Equal({"a", "b", "c"}, f.ActiveChildText.Split({vbCrLf}, StringSplitOptions.None))
-                   Assert.Equal(1, Pages(f))
+                   Assert.Equal(1, Pages(f).Count)
                    ShowText(String.Join(vbCrLf, Enumerable.Range(1, 100)))
-                   Assert.Equal(2, Pages(f))
+                   Assert.Equal(2, Pages(f).Count)
+                   Forms.Form10.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub APrintOfSomePagesDrawsOnlyThoseOfTheWholeLayout()
+        UI.Run(Sub()
+                   Dim f As Form1 = MainForm()
+                   ShowText(String.Join(vbCrLf, Enumerable.Range(1, 150)))
+                   Dim all As List(Of Byte()) = Pages(f)
+                   Dim settings As PrinterSettings = f.PrintDocument1.PrinterSettings
+                   settings.PrintRange = PrintRange.SomePages : settings.FromPage = 2 : settings.ToPage = 2
+                   Dim some As List(Of Byte()) = Pages(f)
+                   settings.PrintRange = PrintRange.AllPages
+                   Assert.Equal(3, all.Count)
+                   Assert.Equal({all(1)}, some)
                    Forms.Form10.Close()
                End Sub)
     End Sub
