@@ -14,8 +14,9 @@ Partial Public Class Form1
             Dim u(3) As Double
             Dim A(NumLoci - 1) As Integer
             Dim sw As New StreamWriter(ProjectPath & "\ExclusionProb.txt")
+            Dim sr As StreamReader = Nothing
             Try
-                Dim sr As New StreamReader(ProjectPath & "\FrequencyData.txt")
+                sr = New StreamReader(ProjectPath & "\FrequencyData.txt")
                 Dim ii As Integer = -1
                 Dim jj As Integer = -1
                 Do While sr.Peek > -1
@@ -37,7 +38,9 @@ Partial Public Class Form1
             Catch ex As Exception
                 MsgBox(ex.Message)
                 ' The writer is closed before the delete so that no partial file is left to be
-                ' taken as a finished cache next time.
+                ' taken as a finished cache next time. The reader is closed too, so the
+                ' frequency file is not left open.
+                If sr IsNot Nothing Then sr.Close()
                 sw.Close()
                 File.Delete(ProjectPath & "\ExclusionProb.txt")
                 Exit Sub

@@ -869,7 +869,7 @@ Public Class Form11
                 End If
                 If NumSamples < 1000 Then
                     msg = "The number of bootstrapping samples is too small!" & vbCrLf & "The minimum number of bootstrapping samples is 1000"
-                ElseIf NumSamples > 1000001 Then
+                ElseIf NumSamples > 1000000 Then
                     msg = "The number of bootstrapping samples is too large!" & vbCrLf & "The maximum number of bootstrapping samples is 1000000"
                 End If
             Catch ex As Exception
@@ -928,9 +928,9 @@ Public Class Form11
             .Maximum = DataGridView2.RowCount + DataGridView3.RowCount : .Value = 0 : .Visible = True
         End With
         Label3.Visible = True : System.Windows.Forms.Application.DoEvents() : Cursor.Current = Cursors.WaitCursor
-        ' sample0 is sized from the smaller group and trimmed with the other samples once the real
-        ' counts are known.
-        ReDim sample0(Math.Min(DataGridView2.RowCount - 1, DataGridView3.RowCount - 1))
+        ' sample0 is sized from group 1, whose loop fills it (duplicated rows can share more values
+        ' than group 2 has rows), and trimmed with the other samples once the real counts are known.
+        ReDim sample0(DataGridView2.RowCount - 1)
         ReDim sample1(DataGridView2.RowCount - 1) : ReDim sample2(DataGridView3.RowCount - 1)
         With DataGridView2
             For j = 0 To .RowCount - 1
@@ -1218,7 +1218,7 @@ Public Class Form11
         NumBins = 100
         ReDim Xvalue(NumBins - 1)
         ReDim Xbin(NumBins - 1)
-        ComputeDiff = (SimuDifference(NumSamples - 1) - SimuDifference(0)) / NumBins
+        ComputeDiff = (SimuDifference(NumSamples - 1) - SimuDifference(0)) / (NumBins - 1)
         ' The outer edges sit just outside the minimum and maximum so the extreme values fall
         ' inside the bins.
         Xbin(0) = SimuDifference(0) - 0.000001

@@ -56,10 +56,11 @@ Public Class Form8
     End Sub
 
     Private Sub Form8_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.SizeChanged
-        form8Design()
+        ' A resize only moves the controls, so the selections made are kept.
+        form8Design(False)
     End Sub
 
-    Private Sub form8Design()
+    Private Sub form8Design(Optional ByVal Refill As Boolean = True)
         Dim Location(1) As Integer
         ' Uses the outer form size. For the 790-wide client, (790 - 325) \ 2 = 232 before borders.
         Location(0) = (Me.Size.Width - 325) \ 2
@@ -71,21 +72,25 @@ Public Class Form8
             ListBox2.Visible = False
             ListBox3.Visible = False
             ListBox1.Location = New Size(Location(0) + 84, Location(1) + 127)
-            ' Refilling on every resize or mode change drops any current selection.
-            ListBox1.Items.Clear()
-            For h = StartIndex To Form5.DataGridView1.Columns.Count - 1
-                ListBox1.Items.Add(Form5.DataGridView1.Columns(h).Name)
-            Next
+            ' Refilling on a mode change drops any current selection.
+            If Refill Then
+                ListBox1.Items.Clear()
+                For h = StartIndex To Form5.DataGridView1.Columns.Count - 1
+                    ListBox1.Items.Add(Form5.DataGridView1.Columns(h).Name)
+                Next
+            End If
             ListBox1.Visible = True
         Else
             ListBox1.Visible = False
             ListBox2.Location = New Size(Location(0) + 84, Location(1) + 127)
             ListBox3.Location = New Size(Location(0) + 84, ListBox2.Size.Height + Location(1) + 135)
-            ListBox2.Items.Clear() : ListBox3.Items.Clear()
-            For h = StartIndex To Form5.DataGridView1.Columns.Count - 1
-                ListBox2.Items.Add(Form5.DataGridView1.Columns(h).Name)
-                ListBox3.Items.Add(Form5.DataGridView1.Columns(h).Name)
-            Next
+            If Refill Then
+                ListBox2.Items.Clear() : ListBox3.Items.Clear()
+                For h = StartIndex To Form5.DataGridView1.Columns.Count - 1
+                    ListBox2.Items.Add(Form5.DataGridView1.Columns(h).Name)
+                    ListBox3.Items.Add(Form5.DataGridView1.Columns(h).Name)
+                Next
+            End If
             ListBox2.Visible = True
             ListBox3.Visible = True
         End If

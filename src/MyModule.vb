@@ -151,6 +151,7 @@ Public Sub ProjectSelectedChanged()
         .Δ19EstimatesToolStripMenuItem.Enabled = False
         .Δ19CI95ToolStripMenuItem.Enabled = False
         .ExclusionProbabilityToolStripMenuItem.Enabled = False
+        .TruthSimulatedToolStripMenuItem.Enabled = False
 
         If MyModule.ProjectPath <> "" Then
             If IO.File.Exists(MyModule.ProjectPath & "\RelatednessEstimates.txt") Then

@@ -148,6 +148,7 @@ Public Class RelatednessGraph
             Application.DoEvents()
             Cursor.Current = Cursors.Default
         Catch exc As Exception
+            If rdr IsNot Nothing Then rdr.Close()
             MessageBox.Show(exc.Message)
             Application.DoEvents()
             Cursor.Current = Cursors.Default
@@ -213,7 +214,8 @@ Public Class RelatednessGraph
         createChart(MyEstimator)
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' Put the image in clipboard
+        ' Put the image in clipboard, once a chart has been drawn
+        If Me.WinChartViewer1.Image Is Nothing Then Return
         Clipboard.SetDataObject(Me.WinChartViewer1.Image, True)
     End Sub
 
@@ -458,6 +460,8 @@ Public Class RelatednessGraph
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' No chart has been drawn, or the out-of-memory path dropped it: there is nothing to save.
+        If HeatChart Is Nothing Then Return
         SaveFileDialog1.Filter = "JPeg Image|*.jpg|Bitmap Image|*.bmp|Gif Image|*.gif|PNG Image|*.png|SVG Image|*.svg|PDF Image|*.pdf"
         SaveFileDialog1.Title = "Save an Image File"
         Dim ret As DialogResult = SaveFileDialog1.ShowDialog()

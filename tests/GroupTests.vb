@@ -70,6 +70,15 @@ Public Class GroupTests
                    UI.Answer("Yes", Fill(Path.Combine(folder, "mygroups.Grp.R"), "Open"))
                    Forms.Form11.TabControl1.SelectedIndex = 1
                    Assert.Equal(1, Forms.Form11.DataGridView2.Rows.Count) : Assert.Equal(2, Forms.Form11.DataGridView3.Rows.Count)
+                   ' Dyad 2, also in group 2, three times in group 1: more shared values than group 2 has rows.
+                   For k As Integer = 1 To 3
+                       SelectRows(Forms.Form11.DataGridView1, 1) : Forms.Form11.Button1.PerformClick()
+                   Next
+                   UI.Answer("Yes")
+                   Forms.Form11.TabControl1.SelectedIndex = 2
+                   Assert.Contains("duplicated rows within grouping 1", UI.Messages.Single)
+                   Forms.Form11.TextBox1.Text = "1000" : Forms.Form11.Button5.PerformClick()
+                   Assert.Equal({"4", "2.5000E-001", "4", "3.5000E-001"}, Cells(Forms.Form11.ListView4.Items(1)).Where(Function(s, i) i = 0 OrElse i = 1 OrElse i = 3 OrElse i = 4))
                    UI.Answer("No")
                    MainForm.CloseProject()
                End Sub)
