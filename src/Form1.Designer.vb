@@ -24,7 +24,7 @@ Partial Class Form1
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.NewProjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem
+        Me.OpenProjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.RecentProjectsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Project1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Project2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -32,15 +32,15 @@ Partial Class Form1
         Me.Project4ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Project5ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Project6ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem
+        Me.CloseProjectToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem
+        Me.OpenFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SaveAsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
         Me.PageSetupToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.PrintPreviewToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.PrintToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.PrintToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.RunToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -51,11 +51,11 @@ Partial Class Form1
         Me.GenotypeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.AlleleFrequencyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.GenotypingErrorRateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem
+        Me.AnalysisParametersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator
         Me.SimulatedAlleleFrequencyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.SimulatedRelatednessToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.SimulatedMissingErrorRatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ViewResultsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.RelatednessToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.RelatednessCI95ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -68,25 +68,25 @@ Partial Class Form1
         Me.Δ7Δ8EstimatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Δ19EstimatesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.Δ19CI95ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem
-        Me.DryadicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.RelatednessPlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.TriadicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.WangToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.LiLynchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.LynchRitlandToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.RitlandToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.QuellerGoodnightToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.DryadicToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.DyadicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.TruthSimulatedToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
         Me.ExclusionProbabilityToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.testToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.TestGroupDifferenceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.EditToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem
+        Me.UndoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.CutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.CopyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.PasteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.HelpToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem
+        Me.HelpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.AboutCoancestryToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.GuideToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
@@ -114,7 +114,7 @@ Partial Class Form1
         '
         Me.MenuStrip1.ImageScalingSize = New System.Drawing.Size(20, 20)
         Me.MenuStrip1.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.RunToolStripMenuItem, Me.ViewDataToolStripMenuItem, Me.ViewResultsToolStripMenuItem, Me.testToolStripMenuItem, Me.EditToolStripMenuItem, Me.HelpToolStripMenuItem1})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.RunToolStripMenuItem, Me.ViewDataToolStripMenuItem, Me.ViewResultsToolStripMenuItem, Me.testToolStripMenuItem, Me.EditToolStripMenuItem, Me.HelpToolStripMenuItem})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Padding = New System.Windows.Forms.Padding(8, 2, 0, 2)
@@ -125,7 +125,7 @@ Partial Class Form1
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewProjectToolStripMenuItem, Me.ToolStripMenuItem4, Me.RecentProjectsToolStripMenuItem, Me.ToolStripMenuItem3, Me.ToolStripSeparator2, Me.ToolStripMenuItem5, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator1, Me.PageSetupToolStripMenuItem, Me.PrintToolStripMenuItem, Me.PrintToolStripMenuItem1, Me.ToolStripSeparator4, Me.ExitToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewProjectToolStripMenuItem, Me.OpenProjectToolStripMenuItem, Me.RecentProjectsToolStripMenuItem, Me.CloseProjectToolStripMenuItem, Me.ToolStripSeparator2, Me.OpenFileToolStripMenuItem, Me.SaveToolStripMenuItem, Me.SaveAsToolStripMenuItem, Me.ToolStripSeparator1, Me.PageSetupToolStripMenuItem, Me.PrintPreviewToolStripMenuItem, Me.PrintToolStripMenuItem, Me.ToolStripSeparator4, Me.ExitToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(44, 24)
         Me.FileToolStripMenuItem.Text = "&File"
@@ -137,12 +137,12 @@ Partial Class Form1
         Me.NewProjectToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
         Me.NewProjectToolStripMenuItem.Text = "&New Project"
         '
-        'ToolStripMenuItem4
+        'OpenProjectToolStripMenuItem
         '
-        Me.ToolStripMenuItem4.Image = CType(resources.GetObject("ToolStripMenuItem4.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
-        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(185, 26)
-        Me.ToolStripMenuItem4.Text = "&Open Project"
+        Me.OpenProjectToolStripMenuItem.Image = CType(resources.GetObject("OpenProjectToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.OpenProjectToolStripMenuItem.Name = "OpenProjectToolStripMenuItem"
+        Me.OpenProjectToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.OpenProjectToolStripMenuItem.Text = "&Open Project"
         '
         'RecentProjectsToolStripMenuItem
         '
@@ -187,35 +187,35 @@ Partial Class Form1
         Me.Project6ToolStripMenuItem.Size = New System.Drawing.Size(142, 26)
         Me.Project6ToolStripMenuItem.Text = "Project 6"
         '
-        'ToolStripMenuItem3
+        'CloseProjectToolStripMenuItem
         '
-        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
-        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(185, 26)
-        Me.ToolStripMenuItem3.Text = "Close Project"
+        Me.CloseProjectToolStripMenuItem.Name = "CloseProjectToolStripMenuItem"
+        Me.CloseProjectToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.CloseProjectToolStripMenuItem.Text = "Close Project"
         '
         'ToolStripSeparator2
         '
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripSeparator2.Size = New System.Drawing.Size(182, 6)
         '
-        'ToolStripMenuItem5
+        'OpenFileToolStripMenuItem
         '
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(185, 26)
-        Me.ToolStripMenuItem5.Text = "Open File"
+        Me.OpenFileToolStripMenuItem.Name = "OpenFileToolStripMenuItem"
+        Me.OpenFileToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.OpenFileToolStripMenuItem.Text = "Open File"
         '
-        'ToolStripMenuItem1
+        'SaveToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Image = CType(resources.GetObject("ToolStripMenuItem1.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(185, 26)
-        Me.ToolStripMenuItem1.Text = "&Save"
+        Me.SaveToolStripMenuItem.Image = CType(resources.GetObject("SaveToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.SaveToolStripMenuItem.Name = "SaveToolStripMenuItem"
+        Me.SaveToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.SaveToolStripMenuItem.Text = "&Save"
         '
-        'ToolStripMenuItem2
+        'SaveAsToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(185, 26)
-        Me.ToolStripMenuItem2.Text = "Save &As"
+        Me.SaveAsToolStripMenuItem.Name = "SaveAsToolStripMenuItem"
+        Me.SaveAsToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.SaveAsToolStripMenuItem.Text = "Save &As"
         '
         'ToolStripSeparator1
         '
@@ -230,19 +230,19 @@ Partial Class Form1
         Me.PageSetupToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
         Me.PageSetupToolStripMenuItem.Text = "Page Set&up"
         '
+        'PrintPreviewToolStripMenuItem
+        '
+        Me.PrintPreviewToolStripMenuItem.Image = CType(resources.GetObject("PrintPreviewToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.PrintPreviewToolStripMenuItem.Name = "PrintPreviewToolStripMenuItem"
+        Me.PrintPreviewToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
+        Me.PrintPreviewToolStripMenuItem.Text = "Print Pre&view"
+        '
         'PrintToolStripMenuItem
         '
         Me.PrintToolStripMenuItem.Image = CType(resources.GetObject("PrintToolStripMenuItem.Image"), System.Drawing.Image)
         Me.PrintToolStripMenuItem.Name = "PrintToolStripMenuItem"
         Me.PrintToolStripMenuItem.Size = New System.Drawing.Size(185, 26)
-        Me.PrintToolStripMenuItem.Text = "Print Pre&view"
-        '
-        'PrintToolStripMenuItem1
-        '
-        Me.PrintToolStripMenuItem1.Image = CType(resources.GetObject("PrintToolStripMenuItem1.Image"), System.Drawing.Image)
-        Me.PrintToolStripMenuItem1.Name = "PrintToolStripMenuItem1"
-        Me.PrintToolStripMenuItem1.Size = New System.Drawing.Size(185, 26)
-        Me.PrintToolStripMenuItem1.Text = "&Print"
+        Me.PrintToolStripMenuItem.Text = "&Print"
         '
         'ToolStripSeparator4
         '
@@ -284,7 +284,7 @@ Partial Class Form1
         '
         'ViewDataToolStripMenuItem
         '
-        Me.ViewDataToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GenotypeToolStripMenuItem, Me.AlleleFrequencyToolStripMenuItem, Me.GenotypingErrorRateToolStripMenuItem, Me.ToolStripMenuItem6, Me.ToolStripSeparator5, Me.SimulatedAlleleFrequencyToolStripMenuItem, Me.SimulatedRelatednessToolStripMenuItem, Me.SToolStripMenuItem})
+        Me.ViewDataToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.GenotypeToolStripMenuItem, Me.AlleleFrequencyToolStripMenuItem, Me.GenotypingErrorRateToolStripMenuItem, Me.AnalysisParametersToolStripMenuItem, Me.ToolStripSeparator5, Me.SimulatedAlleleFrequencyToolStripMenuItem, Me.SimulatedRelatednessToolStripMenuItem, Me.SimulatedMissingErrorRatesToolStripMenuItem})
         Me.ViewDataToolStripMenuItem.Name = "ViewDataToolStripMenuItem"
         Me.ViewDataToolStripMenuItem.Size = New System.Drawing.Size(89, 24)
         Me.ViewDataToolStripMenuItem.Text = "&View Data"
@@ -307,11 +307,11 @@ Partial Class Form1
         Me.GenotypingErrorRateToolStripMenuItem.Size = New System.Drawing.Size(279, 26)
         Me.GenotypingErrorRateToolStripMenuItem.Text = "Genotyping Error Rate"
         '
-        'ToolStripMenuItem6
+        'AnalysisParametersToolStripMenuItem
         '
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(279, 26)
-        Me.ToolStripMenuItem6.Text = "Analysis Parameters"
+        Me.AnalysisParametersToolStripMenuItem.Name = "AnalysisParametersToolStripMenuItem"
+        Me.AnalysisParametersToolStripMenuItem.Size = New System.Drawing.Size(279, 26)
+        Me.AnalysisParametersToolStripMenuItem.Text = "Analysis Parameters"
         '
         'ToolStripSeparator5
         '
@@ -330,15 +330,15 @@ Partial Class Form1
         Me.SimulatedRelatednessToolStripMenuItem.Size = New System.Drawing.Size(279, 26)
         Me.SimulatedRelatednessToolStripMenuItem.Text = "Simulated Relatedness"
         '
-        'SToolStripMenuItem
+        'SimulatedMissingErrorRatesToolStripMenuItem
         '
-        Me.SToolStripMenuItem.Name = "SToolStripMenuItem"
-        Me.SToolStripMenuItem.Size = New System.Drawing.Size(279, 26)
-        Me.SToolStripMenuItem.Text = "Simulated Missing/Error rates"
+        Me.SimulatedMissingErrorRatesToolStripMenuItem.Name = "SimulatedMissingErrorRatesToolStripMenuItem"
+        Me.SimulatedMissingErrorRatesToolStripMenuItem.Size = New System.Drawing.Size(279, 26)
+        Me.SimulatedMissingErrorRatesToolStripMenuItem.Text = "Simulated Missing/Error rates"
         '
         'ViewResultsToolStripMenuItem
         '
-        Me.ViewResultsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RelatednessToolStripMenuItem, Me.RelatednessCI95ToolStripMenuItem, Me.Δ7ToolStripMenuItem, Me.Δ7CI95ToolStripMenuItem, Me.Δ8EstimatesToolStripMenuItem, Me.Δ8CI95ToolStripMenuItem, Me.FEstimatesToolStripMenuItem, Me.FCI95ToolStripMenuItem, Me.Δ7Δ8EstimatesToolStripMenuItem, Me.Δ19EstimatesToolStripMenuItem, Me.Δ19CI95ToolStripMenuItem, Me.ToolStripMenuItem8, Me.ToolStripSeparator3, Me.ExclusionProbabilityToolStripMenuItem})
+        Me.ViewResultsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RelatednessToolStripMenuItem, Me.RelatednessCI95ToolStripMenuItem, Me.Δ7ToolStripMenuItem, Me.Δ7CI95ToolStripMenuItem, Me.Δ8EstimatesToolStripMenuItem, Me.Δ8CI95ToolStripMenuItem, Me.FEstimatesToolStripMenuItem, Me.FCI95ToolStripMenuItem, Me.Δ7Δ8EstimatesToolStripMenuItem, Me.Δ19EstimatesToolStripMenuItem, Me.Δ19CI95ToolStripMenuItem, Me.RelatednessPlotToolStripMenuItem, Me.ToolStripSeparator3, Me.ExclusionProbabilityToolStripMenuItem})
         Me.ViewResultsToolStripMenuItem.Name = "ViewResultsToolStripMenuItem"
         Me.ViewResultsToolStripMenuItem.Size = New System.Drawing.Size(103, 24)
         Me.ViewResultsToolStripMenuItem.Text = "Vie&w Results"
@@ -409,18 +409,18 @@ Partial Class Form1
         Me.Δ19CI95ToolStripMenuItem.Size = New System.Drawing.Size(240, 26)
         Me.Δ19CI95ToolStripMenuItem.Text = "Δ1-Δ9 (CI95)"
         '
-        'ToolStripMenuItem8
+        'RelatednessPlotToolStripMenuItem
         '
-        Me.ToolStripMenuItem8.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DryadicToolStripMenuItem, Me.WangToolStripMenuItem, Me.LiLynchToolStripMenuItem, Me.LynchRitlandToolStripMenuItem, Me.RitlandToolStripMenuItem, Me.QuellerGoodnightToolStripMenuItem, Me.DryadicToolStripMenuItem1, Me.TruthSimulatedToolStripMenuItem})
-        Me.ToolStripMenuItem8.Name = "ToolStripMenuItem8"
-        Me.ToolStripMenuItem8.Size = New System.Drawing.Size(240, 26)
-        Me.ToolStripMenuItem8.Text = "RelatednessPlot"
+        Me.RelatednessPlotToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TriadicToolStripMenuItem, Me.WangToolStripMenuItem, Me.LiLynchToolStripMenuItem, Me.LynchRitlandToolStripMenuItem, Me.RitlandToolStripMenuItem, Me.QuellerGoodnightToolStripMenuItem, Me.DyadicToolStripMenuItem, Me.TruthSimulatedToolStripMenuItem})
+        Me.RelatednessPlotToolStripMenuItem.Name = "RelatednessPlotToolStripMenuItem"
+        Me.RelatednessPlotToolStripMenuItem.Size = New System.Drawing.Size(240, 26)
+        Me.RelatednessPlotToolStripMenuItem.Text = "RelatednessPlot"
         '
-        'DryadicToolStripMenuItem
+        'TriadicToolStripMenuItem
         '
-        Me.DryadicToolStripMenuItem.Name = "DryadicToolStripMenuItem"
-        Me.DryadicToolStripMenuItem.Size = New System.Drawing.Size(203, 26)
-        Me.DryadicToolStripMenuItem.Text = "Triadic"
+        Me.TriadicToolStripMenuItem.Name = "TriadicToolStripMenuItem"
+        Me.TriadicToolStripMenuItem.Size = New System.Drawing.Size(203, 26)
+        Me.TriadicToolStripMenuItem.Text = "Triadic"
         '
         'WangToolStripMenuItem
         '
@@ -452,11 +452,11 @@ Partial Class Form1
         Me.QuellerGoodnightToolStripMenuItem.Size = New System.Drawing.Size(203, 26)
         Me.QuellerGoodnightToolStripMenuItem.Text = "QuellerGoodnight"
         '
-        'DryadicToolStripMenuItem1
+        'DyadicToolStripMenuItem
         '
-        Me.DryadicToolStripMenuItem1.Name = "DryadicToolStripMenuItem1"
-        Me.DryadicToolStripMenuItem1.Size = New System.Drawing.Size(203, 26)
-        Me.DryadicToolStripMenuItem1.Text = "Dryadic"
+        Me.DyadicToolStripMenuItem.Name = "DyadicToolStripMenuItem"
+        Me.DyadicToolStripMenuItem.Size = New System.Drawing.Size(203, 26)
+        Me.DyadicToolStripMenuItem.Text = "Dryadic"
         '
         'TruthSimulatedToolStripMenuItem
         '
@@ -490,18 +490,18 @@ Partial Class Form1
         '
         'EditToolStripMenuItem
         '
-        Me.EditToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem7, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem})
+        Me.EditToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoToolStripMenuItem, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem})
         Me.EditToolStripMenuItem.Name = "EditToolStripMenuItem"
         Me.EditToolStripMenuItem.Size = New System.Drawing.Size(47, 24)
         Me.EditToolStripMenuItem.Text = "&Edit"
         Me.EditToolStripMenuItem.Visible = False
         '
-        'ToolStripMenuItem7
+        'UndoToolStripMenuItem
         '
-        Me.ToolStripMenuItem7.Image = CType(resources.GetObject("ToolStripMenuItem7.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
-        Me.ToolStripMenuItem7.Size = New System.Drawing.Size(120, 26)
-        Me.ToolStripMenuItem7.Text = "Undo"
+        Me.UndoToolStripMenuItem.Image = CType(resources.GetObject("UndoToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.UndoToolStripMenuItem.Name = "UndoToolStripMenuItem"
+        Me.UndoToolStripMenuItem.Size = New System.Drawing.Size(120, 26)
+        Me.UndoToolStripMenuItem.Text = "Undo"
         '
         'CutToolStripMenuItem
         '
@@ -524,12 +524,12 @@ Partial Class Form1
         Me.PasteToolStripMenuItem.Size = New System.Drawing.Size(120, 26)
         Me.PasteToolStripMenuItem.Text = "Paste"
         '
-        'HelpToolStripMenuItem1
+        'HelpToolStripMenuItem
         '
-        Me.HelpToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutCoancestryToolStripMenuItem, Me.GuideToolStripMenuItem})
-        Me.HelpToolStripMenuItem1.Name = "HelpToolStripMenuItem1"
-        Me.HelpToolStripMenuItem1.Size = New System.Drawing.Size(53, 24)
-        Me.HelpToolStripMenuItem1.Text = "&Help"
+        Me.HelpToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AboutCoancestryToolStripMenuItem, Me.GuideToolStripMenuItem})
+        Me.HelpToolStripMenuItem.Name = "HelpToolStripMenuItem"
+        Me.HelpToolStripMenuItem.Size = New System.Drawing.Size(53, 24)
+        Me.HelpToolStripMenuItem.Text = "&Help"
         '
         'AboutCoancestryToolStripMenuItem
         '
@@ -695,7 +695,7 @@ Partial Class Form1
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NewProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecentProjectsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Project1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Project2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -704,12 +704,12 @@ Partial Class Form1
     Friend WithEvents Project5ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Project6ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveAsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents PageSetupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintPreviewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RunToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -5,7 +5,7 @@ Partial Public Class Form1
 
 #Region "Projects"
 
-    Private Sub OpenProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click, OpenToolStripButton.Click
+    Private Sub OpenProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenProjectToolStripMenuItem.Click, OpenToolStripButton.Click
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then OpenProject(FolderBrowserDialog1.SelectedPath)
     End Sub
 
@@ -95,7 +95,7 @@ Partial Public Class Form1
         ProjectSelectedChanged()
     End Sub
 
-    Private Sub CloseProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub CloseProjectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseProjectToolStripMenuItem.Click
         CloseProject()
     End Sub
 
@@ -234,11 +234,11 @@ Partial Public Class Form1
         ShowDataFile("SimuRelatedness.txt", "Simulated Relatedness")
     End Sub
 
-    Private Sub SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SToolStripMenuItem.Click
+    Private Sub SimulatedMissingErrorRatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimulatedMissingErrorRatesToolStripMenuItem.Click
         ShowDataFile("SimuErrorRates.txt", "Simulated Missing/Error rates")
     End Sub
 
-    Private Sub AnalysisParametersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub AnalysisParametersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalysisParametersToolStripMenuItem.Click
         Form10TextBoxFileName = ProjectPath & "\Parameters.txt"
         Form10.ShowFile()
     End Sub
@@ -330,8 +330,8 @@ Partial Public Class Form1
         ShowResults("Delta19CI95.Txt", "Delta1-Delta9 CI95", 20, CI95(Delta19Names))
     End Sub
 
-    Private Sub RelatednessPlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DryadicToolStripMenuItem.Click, WangToolStripMenuItem.Click, LiLynchToolStripMenuItem.Click, LynchRitlandToolStripMenuItem.Click, RitlandToolStripMenuItem.Click, QuellerGoodnightToolStripMenuItem.Click, DryadicToolStripMenuItem1.Click, TruthSimulatedToolStripMenuItem.Click
-        Dim Estimator As Integer = ToolStripMenuItem8.DropDownItems.IndexOf(CType(sender, ToolStripItem)) + 1
+    Private Sub RelatednessPlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TriadicToolStripMenuItem.Click, WangToolStripMenuItem.Click, LiLynchToolStripMenuItem.Click, LynchRitlandToolStripMenuItem.Click, RitlandToolStripMenuItem.Click, QuellerGoodnightToolStripMenuItem.Click, DyadicToolStripMenuItem.Click, TruthSimulatedToolStripMenuItem.Click
+        Dim Estimator As Integer = RelatednessPlotToolStripMenuItem.DropDownItems.IndexOf(CType(sender, ToolStripItem)) + 1
         RelatednessGraph.MdiParent = Me
         RelatednessGraph.Show()
         RelatednessGraph.Activate()
@@ -348,7 +348,7 @@ Partial Public Class Form1
 
 #Region "File and Edit"
 
-    Private Sub OpenFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub OpenFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileToolStripMenuItem.Click
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
         Form10TextBoxFileName = OpenFileDialog1.FileName
         Form10.ShowFile()
@@ -372,7 +372,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click, SaveToolStripButton.Click
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click, SaveToolStripButton.Click
         If TypeOf ActiveMdiChild Is Form10 Then
             SaveActiveChild(Form10TextBoxFileName)
         ElseIf TypeOf ActiveMdiChild Is Form3 Then
@@ -380,7 +380,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         If Not (TypeOf ActiveMdiChild Is Form10 OrElse TypeOf ActiveMdiChild Is Form3) Then Exit Sub
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then SaveActiveChild(SaveFileDialog1.FileName)
     End Sub
@@ -439,7 +439,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click
+    Private Sub PrintPreviewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintPreviewToolStripMenuItem.Click
         ' Mono's preview prints through a status-dialog controller that it finds on the document (as
         ' Print leaves it), and leaves its own there: it gets a preview one, and the printing one is put back.
         Dim Controller As Printing.PrintController = PrintDocument1.PrintController
@@ -453,7 +453,7 @@ Partial Public Class Form1
         PrintDocument1.PrintController = Controller
     End Sub
 
-    Private Sub PrintToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem1.Click, PrintToolStripButton.Click
+    Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintToolStripMenuItem.Click, PrintToolStripButton.Click
         PrintDialog1.Document = PrintDocument1
         If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
@@ -464,7 +464,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub UndoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
+    Private Sub UndoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UndoToolStripMenuItem.Click
         If TypeOf ActiveMdiChild Is Form10 Then Form10.TextBox1.Undo()
     End Sub
 

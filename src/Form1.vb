@@ -4,24 +4,24 @@ Imports System.Globalization
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SimulatedAlleleFrequencyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SimulatedRelatednessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SimulatedMissingErrorRatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnalysisParametersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Δ7Δ8EstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TestGroupDifferenceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AboutCoancestryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
     Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UndoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PasteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseProjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents NewToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents OpenToolStripButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents SaveToolStripButton As System.Windows.Forms.ToolStripButton
@@ -33,14 +33,14 @@ Partial Public Class Form1
     Friend WithEvents GuideToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExclusionProbabilityToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DryadicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RelatednessPlotToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TriadicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents WangToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LiLynchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LynchRitlandToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RitlandToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents QuellerGoodnightToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents DryadicToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DyadicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TruthSimulatedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Δ19EstimatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Δ19CI95ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -70,9 +70,9 @@ Public Sub ProjectSelectedChanged()
         Form1.ViewDataToolStripMenuItem.Enabled = True
         Form1.ViewResultsToolStripMenuItem.Enabled = True
         Form1.NewProjectToolStripMenuItem.Enabled = False
-        Form1.ToolStripMenuItem4.Enabled = False
+        Form1.OpenProjectToolStripMenuItem.Enabled = False
         Form1.RecentProjectsToolStripMenuItem.Enabled = False
-        Form1.ToolStripMenuItem3.Enabled = True
+        Form1.CloseProjectToolStripMenuItem.Enabled = True
         Form1.OpenToolStripButton.Enabled = False
         Form1.NewToolStripButton.Enabled = False
         ' Keeps the first 10 characters of the title as the base name before adding the project. A
@@ -88,9 +88,9 @@ Public Sub ProjectSelectedChanged()
         Form1.Text = Form1.Text.Substring(0, 10)
         Form1.NewProjectToolStripMenuItem.Enabled = True
         Form1.NewToolStripButton.Enabled = True
-        Form1.ToolStripMenuItem4.Enabled = True
+        Form1.OpenProjectToolStripMenuItem.Enabled = True
         Form1.RecentProjectsToolStripMenuItem.Enabled = True
-        Form1.ToolStripMenuItem3.Enabled = False
+        Form1.CloseProjectToolStripMenuItem.Enabled = False
         MyModule.ProjectName = ""
         MyModule.ProjectPath = ""
 
@@ -116,24 +116,24 @@ Public Sub ProjectSelectedChanged()
         Form1.GenotypeToolStripMenuItem.Enabled = True
         Form1.AlleleFrequencyToolStripMenuItem.Enabled = True
         Form1.GenotypingErrorRateToolStripMenuItem.Enabled = True
-        Form1.ToolStripMenuItem6.Enabled = True
+        Form1.AnalysisParametersToolStripMenuItem.Enabled = True
         If MyModule.SimulateGenotype Then
             Form1.SimulatedAlleleFrequencyToolStripMenuItem.Enabled = True
             Form1.SimulatedRelatednessToolStripMenuItem.Enabled = True
-            Form1.SToolStripMenuItem.Enabled = True
+            Form1.SimulatedMissingErrorRatesToolStripMenuItem.Enabled = True
         Else
             Form1.SimulatedAlleleFrequencyToolStripMenuItem.Enabled = False
             Form1.SimulatedRelatednessToolStripMenuItem.Enabled = False
-            Form1.SToolStripMenuItem.Enabled = False
+            Form1.SimulatedMissingErrorRatesToolStripMenuItem.Enabled = False
         End If
     Else
         Form1.GenotypeToolStripMenuItem.Enabled = False
         Form1.AlleleFrequencyToolStripMenuItem.Enabled = False
         Form1.GenotypingErrorRateToolStripMenuItem.Enabled = False
-        Form1.ToolStripMenuItem6.Enabled = False
+        Form1.AnalysisParametersToolStripMenuItem.Enabled = False
         Form1.SimulatedAlleleFrequencyToolStripMenuItem.Enabled = False
         Form1.SimulatedRelatednessToolStripMenuItem.Enabled = False
-        Form1.SToolStripMenuItem.Enabled = False
+        Form1.SimulatedMissingErrorRatesToolStripMenuItem.Enabled = False
     End If
 
     With Form1
@@ -175,7 +175,7 @@ Public Sub ProjectSelectedChanged()
         End If
 
         ' Must come after the file checks, since it reads the Enabled state they set.
-        .ToolStripMenuItem8.Enabled = MyModule.AllDyads And .RelatednessToolStripMenuItem.Enabled
+        .RelatednessPlotToolStripMenuItem.Enabled = MyModule.AllDyads And .RelatednessToolStripMenuItem.Enabled
     End With
 End Sub
 

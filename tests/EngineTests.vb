@@ -127,7 +127,7 @@ Public Class EngineTests
                    Assert.True(f.OpenProject(SmallProject(2000000)))
                    f.StartRunningToolStripMenuItem.PerformClick()
                    Dim engine As Process = CType(GetType(Form1).GetField("EngineProcess", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), Process)
-                   f.ToolStripMenuItem3.PerformClick()
+                   f.CloseProjectToolStripMenuItem.PerformClick()
                    Assert.True(engine.WaitForExit(5000))
                    Assert.True(f.OpenProject(SmallProject()))
                    Assert.True(f.StartRunningToolStripMenuItem.Enabled) : Assert.False(f.StopRunningToolStripMenuItem.Enabled)

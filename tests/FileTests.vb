@@ -23,7 +23,7 @@ Public Class FileTests
                    Assert.Equal({"AA1 1 2 3 4 ", "AA2 1 2 3 5 ", "BB1 1 1 0 0 "}, IO.File.ReadAllLines(copy))
                    Dim file As String = ShowText("one" & vbLf)
                    Forms.Form10.TextBox1.Text = "two"
-                   f.ToolStripMenuItem1.PerformClick()
+                   f.SaveToolStripMenuItem.PerformClick()
                    Assert.Equal("two", IO.File.ReadAllText(file))
                    Dim other As String = Path.Combine(folder, "other.txt")
                    f.SaveActiveChild(other)
@@ -88,7 +88,7 @@ Public Class FileTests
                    Dim printing As PrintController = f.PrintDocument1.PrintController
                    ' Closes the preview, or the message that no printer is installed.
                    UI.Answer()
-                   f.PrintToolStripMenuItem.PerformClick()
+                   f.PrintPreviewToolStripMenuItem.PerformClick()
                    Assert.Same(printing, f.PrintDocument1.PrintController)
                    Forms.Form10.Close()
                End Sub)

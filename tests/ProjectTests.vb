@@ -26,7 +26,7 @@ Public Class ProjectTests
                    Assert.False(f.NewProjectToolStripMenuItem.Enabled) : Assert.False(f.StopRunningToolStripMenuItem.Enabled)
                    ' No results yet.
                    Assert.False(f.RelatednessToolStripMenuItem.Enabled) : Assert.False(f.SimulatedRelatednessToolStripMenuItem.Enabled)
-                   f.ToolStripMenuItem3.PerformClick()
+                   f.CloseProjectToolStripMenuItem.PerformClick()
                    Assert.False(ProjectSelected) : Assert.Equal("Coancestry", f.Text)
                    Assert.False(f.RunToolStripMenuItem.Enabled) : Assert.True(f.NewProjectToolStripMenuItem.Enabled)
                    Assert.False(f.GenotypeToolStripMenuItem.Enabled)

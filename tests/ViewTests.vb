@@ -29,7 +29,7 @@ Public Class ViewTests
                    Assert.Equal(3, Forms.Form3.ListView1.Items.Count)
                    Assert.Equal(5, Forms.Form3.ListView1.Columns.Count)
                    Assert.Equal("BB1", Forms.Form3.ListView1.Items(2).Text)
-                   f.ToolStripMenuItem6.PerformClick()
+                   f.AnalysisParametersToolStripMenuItem.PerformClick()
                    Assert.Equal(File.ReadAllText(Path.Combine(folder, "Parameters.txt")), Forms.Form10.TextBox1.Text)
                    UI.Answer()
                    f.GenotypingErrorRateToolStripMenuItem.PerformClick()
@@ -207,8 +207,8 @@ Public Class ViewTests
                    Dim r() As String = {"0.1", "0.2", "0.3", "0.4", "0.5", "0.6"}, pairs() As String = {"1,2", "1,3", "1,4", "2,3", "2,4", "3,4"}
                    File.WriteAllLines(Path.Combine(folder, "RelatednessEstimates.txt"), Enumerable.Range(0, 6).Select(Function(k) (k + 1) & ",I" & pairs(k).Replace(",", ",I") & ",IIII," & r(k) & ",0,0,0,0,0,0"))
                    Assert.True(MainForm.OpenProject(folder))
-                   Assert.True(MainForm.ToolStripMenuItem8.Enabled)
-                   MainForm.DryadicToolStripMenuItem.PerformClick()
+                   Assert.True(MainForm.RelatednessPlotToolStripMenuItem.Enabled)
+                   MainForm.TriadicToolStripMenuItem.PerformClick()
                    Dim cells As New Dictionary(Of String, String)
                    For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(Forms.RelatednessGraph.WinChartViewer1.ImageMap, "title='\((\d+), (\d+)\) : ([0-9.]+)'")
                        cells(m.Groups(1).Value & "-" & m.Groups(2).Value) = m.Groups(3).Value
