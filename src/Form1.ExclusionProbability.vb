@@ -62,8 +62,6 @@ Partial Public Class Form1
                 Next k
                 Dim iContPar As Integer
                 iContPar = 1
-                Dim a1 As Integer
-                a1 = 2 * iContPar
                 ' With iContPar = 1 this reduces to 1 - 2S2 + S3 + 2S4 - 3S5 - 2S2^2 + 3S2S3.
                 u(1) = 1 - 2 ^ (2 - iContPar) * S(2) - (2 + 2 ^ (3 - 2 * iContPar) - 2 ^ (2 - iContPar)) * S(2) ^ 2 + 2 ^ (3 - 2 * iContPar) * (1 + 2 ^ iContPar - 3 ^ iContPar) * S(2) ^ 3 - 2 * (1 - 3 / 2 ^ iContPar) * S(3) - 2 ^ (1 - 2 * iContPar) * (6 + 3 * 2 ^ iContPar - 4 * 3 ^ iContPar) * S(3) ^ 2 + (3 + 2 ^ (3 - 2 * iContPar) - 3 * 2 ^ (1 - iContPar)) * S(4) - 2 ^ (2 - 2 * iContPar) * (9 + 3 * 2 ^ (1 + iContPar) - 7 * 3 ^ iContPar) * S(2) * S(4) + 2 ^ (2 - 2 * iContPar) * (7 + 2 ^ iContPar - 2 * 3 ^ iContPar) * (S(2) * S(3) - S(5)) + 2 ^ (1 - 2 * iContPar) * (20 + 11 * 2 ^ iContPar - 14 * 3 ^ iContPar) * S(6)
                 u(2) = 1 - 2 ^ (3 - iContPar) * S(2) + 4 ^ (1 - iContPar) * (6 - 4 ^ iContPar) * S(2) ^ 2 - 2 ^ (3 - 2 * iContPar) * (3 - 3 * 2 ^ iContPar + 3 ^ iContPar) * S(2) ^ 3 + 4 ^ (1 - iContPar) * (6 + 2 ^ iContPar - 4 ^ iContPar) * S(3) - 3 * 2 ^ (3 - 2 * iContPar) * (7 - 2 ^ (2 + iContPar) + 3 ^ (iContPar - 1)) * S(2) * S(3) + 3 * 2 ^ (3 - 2 * iContPar) * (4 - 3 * 2 ^ iContPar + 3 ^ (iContPar - 1) + 4 ^ (iContPar - 1)) * S(3) ^ 2 - 3 * 2 ^ (1 - 2 * iContPar) * (14 - 2 ^ (2 + iContPar) - 4 ^ iContPar) * S(4) + 4 ^ (1 - iContPar) * (45 - 37 * 2 ^ iContPar + 2 ^ (1 + 2 * iContPar) + 7 * 3 ^ iContPar) * S(2) * S(4) + 2 ^ (3 - 2 * iContPar) * (27 - 31 * 2 ^ (iContPar - 1) + 3 ^ iContPar + 4 ^ (iContPar - 1)) * S(5) - 4 ^ (1 - iContPar) * (66 - 51 * 2 ^ iContPar + 7 * 3 ^ iContPar + 15 * 4 ^ (iContPar - 1)) * S(6)

@@ -631,7 +631,6 @@ Public Class Form11
     Private Sub RemoveRows(ByRef DataGridViewX As DataGridView, ByVal NumWorkTable As Integer, ByRef deleteRows As DataGridViewSelectedRowCollection)
         Dim i As Integer, j As Integer, myIds() As Integer, NumRows As Integer, itemp As Integer
         Dim TempArray As String()
-        Dim row As DataGridViewRow
         With DataGridViewX
             If deleteRows.Count = .Rows.Count Then
                 DisposeWorkTable(NumWorkTable)
@@ -896,7 +895,7 @@ Public Class Form11
         SampleSize(1) = DataGridView3.RowCount
 
         With ProgressBar1
-            .Minimum = 0 : .Maximum = CInt(SampleSize(0) + SampleSize(1)) : .Value = 0 : .Visible = True
+            .Minimum = 0 : .Maximum = SampleSize(0) + SampleSize(1) : .Value = 0 : .Visible = True
         End With
         Label3.Text = "Preparing data!" : Label3.Visible = True
         System.Windows.Forms.Application.DoEvents() : Cursor.Current = Cursors.WaitCursor

@@ -56,7 +56,7 @@ Public Class Form5
         Button4.Visible = False
         Button5.Visible = False
         Form2.Close()
-        Dim nHandle, errcode As Integer
+        Dim nHandle As Integer
         ' The plotting tool is told to exit only when DPlot_Start returns handle 1.
         DPlot_Start(1, nHandle)
         If nHandle = 1 Then
@@ -103,16 +103,13 @@ Public Class Form5
         ' The population index is the last dimension because ReDim Preserve can only grow the last
         ' dimension of a multi-dimensional array.
         Dim Pup(0) As String, PupSize(0) As Integer, PupBySum(NumCol, 0) As Double, PupBySum2(NumCol, 0) As Double, PupBySum3(NumCol - 1, 0) As Double
-        Dim ByPop As Boolean
 
         ' x is reused for every row. Each cell from StartCol to NumCol is overwritten before it is
         ' read, so no value carries over between rows.
         Dim x(NumCol) As Double, TempPup As String
         For i As Integer = 0 To NumRow - 1
             For j As Integer = StartCol To NumCol
-                Dim DG1 As DataGridView = DataGridView1
-                x(j) = CDbl(DG1.Rows(i).Cells(j).Value)
-                DG1 = Nothing
+                x(j) = CDbl(DataGridView1.Rows(i).Cells(j).Value)
 
                 sum(j) += x(j)
                 For l As Integer = StartCol To j

@@ -66,7 +66,7 @@ Public Class RelatednessGraph
             Return
         End Try
 
-        Dim RelFile, strLine, PartLine As String
+        Dim RelFile, strLine As String
         RelFile = ProjectPath & "\RelatednessEstimates.Txt"
         Dim rdr As IO.StreamReader
 
@@ -78,7 +78,7 @@ Public Class RelatednessGraph
 
             Dim fstr As New System.IO.FileStream(RelFile, IO.FileMode.Open, IO.FileAccess.Read)
             rdr = New System.IO.StreamReader(fstr)
-            Dim DlmtrIdx1, DlmtrIdx2, DlmtrCnt, CurrentPosition, Others1, Others2, ii As Integer
+            Dim DlmtrIdx1, DlmtrIdx2, DlmtrCnt, CurrentPosition, Others1, ii As Integer
             Dim ylabel, colidx As Integer
             strLine = ""
             ' The estimate is the field after this many commas. For example, with estimator 2 it
@@ -325,7 +325,7 @@ Public Class RelatednessGraph
         ' example, a cell size of 0.5 gives a tick every 20 individuals.
         xyIncr = Math.Max(1, 10 / scale_factor)
         HeatChart.xAxis().setLinearScale(xStartEnd(0), xStartEnd(1), xyIncr)
-        HeatChart.yAxis().setLinearScale(yStartEnd(0), yStartEnd(1), 1 * xyIncr)
+        HeatChart.yAxis().setLinearScale(yStartEnd(0), yStartEnd(1), xyIncr)
         'Set the left/bottom axis margin to half of the cell size so that they align with the
         'heat map rectangle
         HeatChart.xAxis().setMargin(scale_factor / 2, scale_factor - CInt(scale_factor / 2))
@@ -369,7 +369,7 @@ Public Class RelatednessGraph
         ib = IncrExtra - 1 ' The index in the array for the last element
         Dim xdata(ib), ydata(ib), extraZ(ib) As Double
 
-        Dim i, xi, yi As Integer
+        Dim i As Integer
 
 
         ' Cells are drawn as square scatter symbols, with one layer per run of equal colour. This
@@ -401,9 +401,9 @@ Public Class RelatednessGraph
             ' One more data point to add. Check whether have a enough place to add. If not, increase the data array.
             If num > UBound(xdata) Then
                 Try
-                    ReDim Preserve xdata(num + (ib + 1) - 1)
-                    ReDim Preserve ydata(num + (ib + 1) - 1)
-                    ReDim Preserve extraZ(num + (ib + 1) - 1)
+                    ReDim Preserve xdata(num + IncrExtra - 1)
+                    ReDim Preserve ydata(num + IncrExtra - 1)
+                    ReDim Preserve extraZ(num + IncrExtra - 1)
                 Catch expe As Exception
                     MsgBox("Out of memory! You need to reduce zoom size or/and reduce the number of individuals plotted on both x and y, and then redraw the graph!")
                     Me.HeatChart.removeDynamicLayer()
