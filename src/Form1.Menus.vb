@@ -29,7 +29,7 @@ Partial Public Class Form1
             NumLoci = Value("NumLoci") : NumIndividuals = Value("NumIndividuals") : MaxNumAllele = Value("MaxNumAllele")
             SimulateGenotype = Value("SimulateGenotype") = 1 : ConstrainF = Value("ConstrainF") : BootsSamples = Value("BootsSamples")
             AllDyads = Value("AllDyads") = 1 : NumberofDyads = Value("NumberofDyads")
-            For i As Integer = 0 To 6
+            For i As Integer = 0 To RMethod.Length - 1
                 RMethod(i) = If(Par.ContainsKey("RMethod") AndAlso i < Par("RMethod").Length, CInt(Par("RMethod")(i)), 0)
             Next
             ErrorRateFileName = If(Par.ContainsKey("ErrorRateFile"), Par("ErrorRateFile")(0), "")
@@ -60,7 +60,7 @@ Partial Public Class Form1
     Public Sub AddRecentProject(ByVal Folder As String)
         Dim List As New List(Of String) From {Folder}
         For i As Integer = 0 To NumberRecentProjects - 1
-            If RecentProjects(i) <> Folder AndAlso List.Count < 6 Then List.Add(RecentProjects(i))
+            If RecentProjects(i) <> Folder AndAlso List.Count < RecentProjects.Length Then List.Add(RecentProjects(i))
         Next
         Try
             File.WriteAllLines(CurrentDir & "\RecentProjects.txt", List)

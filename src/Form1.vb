@@ -100,14 +100,14 @@ Partial Public Class Form1
         Dim FileName As String = CurrentDir & "\RecentProjects.txt"
         If File.Exists(FileName) Then
             For Each line As String In File.ReadAllLines(FileName)
-                If Trim(line) <> "" AndAlso NumberRecentProjects < 6 Then
+                If Trim(line) <> "" AndAlso NumberRecentProjects < RecentProjects.Length Then
                     RecentProjects(NumberRecentProjects) = Trim(line)
                     NumberRecentProjects += 1
                 End If
             Next
         End If
         Dim Items() As ToolStripMenuItem = {Project1ToolStripMenuItem, Project2ToolStripMenuItem, Project3ToolStripMenuItem, Project4ToolStripMenuItem, Project5ToolStripMenuItem, Project6ToolStripMenuItem}
-        For i As Integer = 0 To 5
+        For i As Integer = 0 To Items.Length - 1
             Items(i).Visible = i < NumberRecentProjects
             If i < NumberRecentProjects Then Items(i).Text = RecentProjects(i)
         Next

@@ -159,7 +159,7 @@ Public Class Form4
             Freq.AppendLine(String.Join(" ", Freqs(l).Select(Function(x) x.ToString("0.######", CultureInfo.InvariantCulture))))
         Next
         If Not Files.ContainsKey("FrequencyData.txt") Then Files("FrequencyData.txt") = Freq.ToString
-        Dim Methods As String = String.Join(" ", Enumerable.Range(0, 7).Select(Function(i) If(CheckedListBox1.GetItemChecked(i), "1", "0")))
+        Dim Methods As String = String.Join(" ", Enumerable.Range(0, RMethod.Length).Select(Function(i) If(CheckedListBox1.GetItemChecked(i), "1", "0")))
         Dim Par As New Text.StringBuilder
         Par.AppendLine("NumLoci " & Loci).AppendLine("NumIndividuals " & Individuals).AppendLine("MaxNumAllele " & Names.Max(Function(v) v.Length))
         Par.AppendLine("SimulateGenotype " & If(RadioButton2.Checked, 1, 0)).AppendLine("ConstrainF " & If(CheckBox1.Checked, 0, 1))

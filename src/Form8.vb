@@ -11,17 +11,17 @@ Public Class Form8
             For Each i As Int32 In ListBox1.SelectedIndices
                 ' Only the first seven list positions are checked against RMethod, and only when
                 ' Form5 shows point estimates; a zero entry blocks the plot.
-                If i < 7 Then If RMethod(i) = 0 Then _
+                If i < RMethod.Length Then If RMethod(i) = 0 Then _
                     MsgBox("Estimates unavailable from estimator " & CStr(1 + i) & ", " & ListBox1.Items(i).ToString & "!", MsgBoxStyle.Exclamation, "Error Information") : Exit Sub
             Next
         End If
         If RadioButton2.Checked AndAlso Form5.Text = "Relatedness Point Estimates" Then
             For Each i As Int32 In ListBox2.SelectedIndices
-                If i < 7 Then If RMethod(i) = 0 Then _
+                If i < RMethod.Length Then If RMethod(i) = 0 Then _
                     MsgBox("Estimates unavailable from estimator " & CStr(1 + i) & ", " & ListBox2.Items(i).ToString & "!", MsgBoxStyle.Exclamation, "Error Information") : Exit Sub
             Next
             For Each i As Int32 In ListBox3.SelectedIndices
-                If i < 7 Then If RMethod(i) = 0 Then _
+                If i < RMethod.Length Then If RMethod(i) = 0 Then _
                     MsgBox("Estimates unavailable from estimator " & CStr(1 + i) & ", " & ListBox3.Items(i).ToString & "!", MsgBoxStyle.Exclamation, "Error Information") : Exit Sub
             Next
         End If
