@@ -119,13 +119,13 @@ Public Class Form9
         '---------------------------------------------------------------------
         ' Empirically make the form works well with different screen
         ' resolutions.
-        Dim xratio As Integer
-        Dim yratio As Integer
+        Dim BlockWidth As Integer
+        Dim BlockHeight As Integer
 
         '-----------------------------------------------------
-        ' Retrieve x and y aspect ratio of the resolution.
-        xratio = 341
-        yratio = 320
+        ' The width and height of the block of controls.
+        BlockWidth = 341
+        BlockHeight = 320
 
         '-----------------------------------------------------
         ' Redesign the location of the components.
@@ -133,8 +133,8 @@ Public Class Form9
 
         ' The 341 width is the GroupBox offset 212 plus its width 129, so the whole block is
         ' centred. For example, a width of 841 gives (841 - 341) \ 2 = 250.
-        location(0) = (Size.Width - xratio) \ 2
-        location(1) = (Size.Height - yratio) \ 2
+        location(0) = (Size.Width - BlockWidth) \ 2
+        location(1) = (Size.Height - BlockHeight) \ 2
 
         ' Every other control is placed relative to Panel1, so changing one offset means checking
         ' the others.
