@@ -555,14 +555,14 @@ Public Class Form11
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim deleteRows As DataGridViewSelectedRowCollection
+        Dim addRows As DataGridViewSelectedRowCollection
         Dim i As Integer
 
         Cursor.Current = Cursors.WaitCursor
 
-        deleteRows = DataGridView1.SelectedRows
+        addRows = DataGridView1.SelectedRows
 
-        If deleteRows.Count = 0 Then
+        If addRows.Count = 0 Then
             MsgBox("No selection has been made!" & vbCrLf & "Click row heads to select rows", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
@@ -574,7 +574,7 @@ Public Class Form11
 
         Next
 
-        AppendDataTable(deleteRows, 1, DataGridView2)
+        AppendDataTable(addRows, 1, DataGridView2)
 
         System.Windows.Forms.Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
@@ -674,14 +674,14 @@ Public Class Form11
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim deleteRows As DataGridViewSelectedRowCollection
+        Dim addRows As DataGridViewSelectedRowCollection
         Dim i As Integer
 
         Cursor.Current = Cursors.WaitCursor
 
-        deleteRows = DataGridView1.SelectedRows
+        addRows = DataGridView1.SelectedRows
 
-        If deleteRows.Count = 0 Then
+        If addRows.Count = 0 Then
             MsgBox("No selection has been made!" & vbCrLf & "Click row heads to select rows", MsgBoxStyle.Information, "Information")
             Exit Sub
         End If
@@ -692,7 +692,7 @@ Public Class Form11
 
         Next
 
-        AppendDataTable(deleteRows, 2, DataGridView3)
+        AppendDataTable(addRows, 2, DataGridView3)
 
         System.Windows.Forms.Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
@@ -749,15 +749,15 @@ Public Class Form11
     End Sub
 
     ''' <summary>
-    ''' Callers pass a non-empty selection, because deleteRows(0) sets the column count.
+    ''' Callers pass a non-empty selection, because addRows(0) sets the column count.
     ''' </summary>
-    Private Sub AppendDataTable(ByVal deleteRows As DataGridViewSelectedRowCollection, ByVal NumWorkTable As Integer, ByVal myDataGridView As System.Windows.Forms.DataGridView)
-        Dim RowNumMyGridView As Integer, RowNumMydeleteRows As Integer, ColumnCount As Integer
+    Private Sub AppendDataTable(ByVal addRows As DataGridViewSelectedRowCollection, ByVal NumWorkTable As Integer, ByVal myDataGridView As System.Windows.Forms.DataGridView)
+        Dim RowNumMyGridView As Integer, RowNumAddRows As Integer, ColumnCount As Integer
         Dim row As DataGridViewRow, TempArray As String(), myIds() As Integer, k As Integer, j As Integer
 
         RowNumMyGridView = myDataGridView.RowCount
-        RowNumMydeleteRows = deleteRows.Count
-        ColumnCount = deleteRows(0).Cells.Count
+        RowNumAddRows = addRows.Count
+        ColumnCount = addRows(0).Cells.Count
 
         ReDim TempArray(ColumnCount - 1)
 
@@ -765,20 +765,20 @@ Public Class Form11
         ' is rebuilt by ID from MyDataTable in one bulk load. Otherwise the selected rows are
         ' appended cell by cell. Example: 40 existing rows and 5 added (40 < 50) rebuild, while 60
         ' existing rows append.
-        If RowNumMydeleteRows > 0 AndAlso RowNumMyGridView < 10 * RowNumMydeleteRows Then
+        If RowNumAddRows > 0 AndAlso RowNumMyGridView < 10 * RowNumAddRows Then
             'switch to one-command-two-time databinding to expedite the processing time
-            ReDim myIds(RowNumMyGridView + RowNumMydeleteRows - 1)
+            ReDim myIds(RowNumMyGridView + RowNumAddRows - 1)
             For j = 0 To RowNumMyGridView - 1
                 myIds(j) = myDataGridView.Rows(j).Cells(0).Value - 1
             Next
             k = RowNumMyGridView - 1
-            For Each row In deleteRows
+            For Each row In addRows
                 k = k + 1 : myIds(k) = row.Cells(0).Value - 1
             Next
             'dispose workTable and populate workTable with WorkDataTable
             DisposeWorkTable(NumWorkTable)
             workTable(NumWorkTable).BeginLoadData()
-            For j = 0 To RowNumMyGridView + RowNumMydeleteRows - 1
+            For j = 0 To RowNumMyGridView + RowNumAddRows - 1
                 For k = 0 To ColumnCount - 1
                     TempArray(k) = MyDataTable(myIds(j), k)
                 Next
@@ -788,7 +788,7 @@ Public Class Form11
         Else
             'the routine below is for the case of adding a few rows from workTable(0)
             workTable(NumWorkTable).BeginLoadData()
-            For Each row In deleteRows
+            For Each row In addRows
                 For j = 0 To ColumnCount - 1
                     TempArray(j) = row.Cells(j).Value
                 Next
