@@ -32,7 +32,7 @@ Partial Class Form12
         Me.browserGoButton = New System.Windows.Forms.ToolStripButton()
         Me.simpleBrowserStatusStrip = New System.Windows.Forms.StatusStrip()
         Me.browserStatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.ToolStripButton1 = New System.Windows.Forms.ToolStripButton()
+        Me.browserHomeButton = New System.Windows.Forms.ToolStripButton()
         Me.simpleBrowserToolStrip.SuspendLayout()
         Me.simpleBrowserStatusStrip.SuspendLayout()
         Me.SuspendLayout()
@@ -49,7 +49,7 @@ Partial Class Form12
         '
         'simpleBrowserToolStrip
         '
-        Me.simpleBrowserToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripButton1, Me.browserBackButton, Me.browserForwardButton, Me.browserStopButton, Me.browserRefreshButton, Me.browserSeparator, Me.browserAddressLabel, Me.browserAddressTextBox, Me.browserGoButton})
+        Me.simpleBrowserToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.browserHomeButton, Me.browserBackButton, Me.browserForwardButton, Me.browserStopButton, Me.browserRefreshButton, Me.browserSeparator, Me.browserAddressLabel, Me.browserAddressTextBox, Me.browserGoButton})
         Me.simpleBrowserToolStrip.Location = New System.Drawing.Point(0, 0)
         Me.simpleBrowserToolStrip.Name = "simpleBrowserToolStrip"
         Me.simpleBrowserToolStrip.Size = New System.Drawing.Size(746, 25)
@@ -126,14 +126,14 @@ Partial Class Form12
         Me.browserStatusLabel.Spring = True
         Me.browserStatusLabel.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
-        'ToolStripButton1
+        'browserHomeButton
         '
-        Me.ToolStripButton1.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
-        Me.ToolStripButton1.Image = CType(resources.GetObject("ToolStripButton1.Image"), System.Drawing.Image)
-        Me.ToolStripButton1.ImageTransparentColor = System.Drawing.Color.Magenta
-        Me.ToolStripButton1.Name = "ToolStripButton1"
-        Me.ToolStripButton1.Size = New System.Drawing.Size(45, 22)
-        Me.ToolStripButton1.Text = "Home"
+        Me.browserHomeButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.browserHomeButton.Image = CType(resources.GetObject("browserHomeButton.Image"), System.Drawing.Image)
+        Me.browserHomeButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.browserHomeButton.Name = "browserHomeButton"
+        Me.browserHomeButton.Size = New System.Drawing.Size(45, 22)
+        Me.browserHomeButton.Text = "Home"
         '
         'Form12
         '
@@ -166,5 +166,5 @@ Partial Class Form12
     Friend WithEvents browserGoButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents simpleBrowserStatusStrip As System.Windows.Forms.StatusStrip
     Friend WithEvents browserStatusLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents browserHomeButton As System.Windows.Forms.ToolStripButton
 End Class

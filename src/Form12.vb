@@ -102,7 +102,7 @@ Public Class Form12
     End Sub
 
     'Re-loads the program's home page (home button)
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+    Private Sub browserHomeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles browserHomeButton.Click
         ' Reuses the path built in Load.
         WebBrowser1.Url = New Uri(Path)
     End Sub
